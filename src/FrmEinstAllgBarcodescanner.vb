@@ -50,7 +50,7 @@ Public Class FrmEinstAllgBarcodescanner
         Pure_Formularfelder_Laden(Me, "APPPARAMETER", Nothing, Nothing)
 
 
-        mdlAllgemein.Protokoll.WriteEntry("Modul Einstellungen Barcodescanner wurde aufgerufen", 999)
+        Protokoll.WriteEntry("Modul Einstellungen Barcodescanner wurde aufgerufen", 999)
 
         Meldung = "Um zu erkennen, dass die folgenden Zeichen ein Barcode sind - und um zu erkennen, dass die Zeichen, die gerade eingelesen wurden ein Barcode war empfehlen wir den Einsatz von einem Präfix- und einem Suffix-Zeichen" & vbNewLine
         Meldung = Meldung & "insbesondere, wenn Sie im Barcode Sonderzeichen wie - (Minus) oder + (Plus) einsetzen kann CSI sonst nicht erkennen, ob es ein Barcode war oder eine Mengeneingabe." & vbNewLine
