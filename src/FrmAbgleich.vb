@@ -982,7 +982,7 @@ Schleifenende:
                     Exit While
                 End If
                 Try
-                    Application.DoEvents()
+                    System.Windows.Forms.Application.DoEvents()
                 Catch ex As Exception
                     Abbruch_Angefordert_Counter = 10
                 End Try
@@ -1163,7 +1163,7 @@ Schleifenende:
                     Exit While
                 End If
                 Try
-                    Application.DoEvents()
+                    System.Windows.Forms.Application.DoEvents()
                 Catch ex As Exception
                     Abbruch_Angefordert_Counter = 10
                 End Try

@@ -349,7 +349,7 @@ Public Class FrmInventur2BP
                     Exit While
                 End If
                 Try
-                    Application.DoEvents()
+                    System.Windows.Forms.Application.DoEvents()
                 Catch ex As Exception
                     ' Any exception from the message pump sets the counter to 10, which ends the
                     ' loop on the next check.
@@ -768,7 +768,7 @@ Public Class FrmInventur2BP
 
         ' The literal has no time part, so only entries from before the start of the chosen day
         ' are deleted.
-        wo = "Delete from CSIINVENTUR where CSIINVENTUR.changetime<'" & Day(DPDatenLoeschenVor.Value) & "." & Month(DPDatenLoeschenVor.Value) & "." & Year(DPDatenLoeschenVor.Value) & "';"
+        wo = "Delete from CSIINVENTUR where CSIINVENTUR.changetime<'" & DateAndTime.Day(DPDatenLoeschenVor.Value) & "." & Month(DPDatenLoeschenVor.Value) & "." & Year(DPDatenLoeschenVor.Value) & "';"
         ErrMsg = ""
         FBExecuteSQLNonQuery(wo, Nothing, ErrMsg)
 

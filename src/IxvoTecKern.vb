@@ -221,3 +221,27 @@ Public Class INIAccess
         Return Vorgabe
     End Function
 End Class
+
+Partial Module IxvoTec
+    ''' <summary>
+    ''' Scales a picture to fit Breite x Hoehe, keeping its proportions, and saves it as JPEG with
+    ''' that quality; Quelle and Ziel may be the same file.
+    ''' </summary>
+    Public Sub ResizePicture(ByVal Quelle As String, ByVal Ziel As String, ByVal Breite As Integer, ByVal Hoehe As Integer, ByVal Qualitaet As Integer, ByVal p6 As Boolean)
+        Dim Original As Image
+        Using Strom As New IO.MemoryStream(IO.File.ReadAllBytes(Quelle))
+            Original = Image.FromStream(Strom)
+        End Using
+        Dim Faktor As Double = Math.Min(1.0, Math.Min(Breite / Original.Width, Hoehe / Original.Height))
+        Using Neu As New Bitmap(Math.Max(1, CInt(Original.Width * Faktor)), Math.Max(1, CInt(Original.Height * Faktor)))
+            Using g As Graphics = Graphics.FromImage(Neu)
+                g.DrawImage(Original, 0, 0, Neu.Width, Neu.Height)
+            End Using
+            Original.Dispose()
+            Dim Codec As Imaging.ImageCodecInfo = Imaging.ImageCodecInfo.GetImageEncoders.First(Function(c) c.FormatID = Imaging.ImageFormat.Jpeg.Guid)
+            Dim Parameter As New Imaging.EncoderParameters(1)
+            Parameter.Param(0) = New Imaging.EncoderParameter(Imaging.Encoder.Quality, CLng(Qualitaet))
+            Neu.Save(Ziel, Codec, Parameter)
+        End Using
+    End Sub
+End Module

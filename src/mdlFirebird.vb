@@ -1,10 +1,11 @@
 Imports FirebirdSql.Data.FirebirdClient
 
 ''' <summary>
-''' The Firebird layer: the main database (settings, counts, field assignments) and the
-''' helpers that every form calls. A helper given no connection works on the main database.
+''' The Firebird layer of Module IxvoTec (the files call it also as IxvoTec.FBSetProgrammParameter):
+''' the main database (settings, counts, field assignments) and the helpers that every form
+''' calls. A helper given no connection works on the main database.
 ''' </summary>
-Module mdlFirebird
+Partial Module IxvoTec
     Public FBcsb As FbConnectionStringBuilder
     Public FBserver As String = ""
     Public FBConnection As FbConnection
