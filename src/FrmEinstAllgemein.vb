@@ -1,6 +1,6 @@
 Public Class FrmEinstAllgemein
 
-    Dim SQLFreischaltung As Boolean = False
+    Friend Shared SQLFreischaltung As Boolean = False
 
     Private Sub CmdExit_Click(sender As Object, e As EventArgs) Handles CmdExit.Click
         Me.Close()
