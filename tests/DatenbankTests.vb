@@ -1,0 +1,48 @@
+Imports FirebirdSql.Data.FirebirdClient
+Imports IxvoTec
+
+''' <summary>The Firebird layer as FrmLogin_Load joins it: a first start creates the database; settings come back.</summary>
+Public Class DatenbankTests
+    Private Shared Function NeueDatenbank() As String
+        Dim Ordner As String = IO.Path.Combine(IO.Path.GetTempPath, "ixvotec-test-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Ordner, "Protokoll"))
+        IxvoTec.CommonAppDataFolder = Ordner
+        IxvoTec.Protokoll = New Protokolldatei(IO.Path.Combine(Ordner, "Protokoll", "test.txt"))
+        Dim b As New FbConnectionStringBuilder With {.Database = Ordner & "\Datenbank\IxvoTec.FDB", .ServerType = FbServerType.Embedded, .UserID = "SYSDBA", .Password = "masterkey", .Dialect = 3}
+        Return b.ToString
+    End Function
+
+    <Fact>
+    Public Sub ErsterStartLegtDatenbankAnUndEinstellungenKommenZurueck()
+        Dim cs As String = NeueDatenbank()
+        Assert.True(FBConnectToDatabase(cs), IxvoTec.Meldung)
+        Assert.True(FBExistsTable("CSIINVENTUR", Nothing))
+        Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
+        Assert.Equal(3, FBGetProgrammParameter("DBVERSION", FBProgramParameterType.INTEGER, "APPPARAMETER"))
+
+        FBSetProgrammParameter("ARTIKUEBERNEHMENUSED", FBProgramParameterType.STRING, "ARTIKEL.ArtNr", "APPPARAMETER")
+        FBHashProgrammParameter.Clear()
+        Assert.Equal("ARTIKEL.ArtNr", FBGetProgrammParameter("ArtikUebernehmenUsed", FBProgramParameterType.STRING, "APPPARAMETER"))
+        Assert.Equal("", FBGetProgrammParameter("GIBTESNICHT", FBProgramParameterType.STRING, "APPPARAMETER"))
+        Assert.Equal(False, FBGetProgrammParameter("GIBTESNICHT", FBProgramParameterType.BOOLEAN, "APPPARAMETER"))
+
+        ' The next start opens the same database and keeps what it holds.
+        FBConnection.Close()
+        FBHashProgrammParameter.Clear()
+        Assert.True(FBConnectToDatabase(cs))
+        Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
+        Assert.Equal("ARTIKEL.ArtNr", FBGetProgrammParameter("ARTIKUEBERNEHMENUSED", FBProgramParameterType.STRING, "APPPARAMETER"))
+    End Sub
+
+    <Fact>
+    Public Sub ZaehlungBekommtIdUndZeit()
+        Assert.True(FBConnectToDatabase(NeueDatenbank()))
+        Dim cmd As New FbCommand("INSERT INTO CSIINVENTUR (ARTNR, LAGNR, MGE) VALUES (@A, @L, @M)")
+        cmd.Parameters.AddWithValue("@A", "1000")
+        cmd.Parameters.AddWithValue("@L", "1")
+        cmd.Parameters.AddWithValue("@M", 2.5)
+        Assert.True(FBExecuteQueryWithParameter(cmd).Result)
+        Assert.Equal(2.5, FBGetOneDoubleValue("SELECT SUM(MGE) FROM CSIINVENTUR WHERE ID = 1"))
+        Assert.True(FBGetOneDateValue("SELECT MIN(CHANGETIME) FROM CSIINVENTUR", #1/1/1900#, Nothing) > Now.AddMinutes(-5))
+    End Sub
+End Class
