@@ -542,8 +542,7 @@ Module IxvoTec
         FBcsb_ArtikelLager.Dialect = 3
 
         Try
-            FB_CON_ArtikelLager = New FbConnection(FBcsb_ArtikelLager.ToString)
-            FB_CON_ArtikelLager.Open()
+            FB_CON_ArtikelLager = FBDatenbankOeffnenOderAnlegen(FBcsb_ArtikelLager.ToString, ArtikelLagerSchema)
         Catch ex As SystemException
             Meldung = "Beim Versuch, eine Verbindung zur Artikel und Lager Datenbank herzustellen, ist ein Fehler aufgetreten: " & vbNewLine
             ' This number is the Firebird I/O error code. When the message contains it, hints
