@@ -3,19 +3,10 @@ Imports IxvoTec
 
 ''' <summary>The Firebird layer as FrmLogin_Load joins it: a first start creates the database; settings come back.</summary>
 Public Class DatenbankTests
-    Private Shared Function NeueDatenbank() As String
-        Dim Ordner As String = IO.Path.Combine(IO.Path.GetTempPath, "ixvotec-test-" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(IO.Path.Combine(Ordner, "Protokoll"))
-        IxvoTec.CommonAppDataFolder = Ordner
-        IxvoTec.Protokoll = New Protokolldatei(IO.Path.Combine(Ordner, "Protokoll", "test.txt"))
-        Dim b As New FbConnectionStringBuilder With {.Database = Ordner & "\Datenbank\IxvoTec.FDB", .ServerType = FbServerType.Embedded, .UserID = "SYSDBA", .Password = "masterkey", .Dialect = 3}
-        Return b.ToString
-    End Function
-
     <Fact>
     Public Sub ErsterStartLegtDatenbankAnUndEinstellungenKommenZurueck()
-        Dim cs As String = NeueDatenbank()
-        Assert.True(FBConnectToDatabase(cs), IxvoTec.Meldung)
+        Testumgebung.Neu()
+        Dim cs As String = FBcsb.ToString
         Assert.True(FBExistsTable("CSIINVENTUR", Nothing))
         Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
         Assert.Equal(3, FBGetProgrammParameter("DBVERSION", FBProgramParameterType.INTEGER, "APPPARAMETER"))
@@ -36,7 +27,7 @@ Public Class DatenbankTests
 
     <Fact>
     Public Sub ZaehlungBekommtIdUndZeit()
-        Assert.True(FBConnectToDatabase(NeueDatenbank()))
+        Testumgebung.Neu()
         Dim cmd As New FbCommand("INSERT INTO CSIINVENTUR (ARTNR, LAGNR, MGE) VALUES (@A, @L, @M)")
         cmd.Parameters.AddWithValue("@A", "1000")
         cmd.Parameters.AddWithValue("@L", "1")
