@@ -83,6 +83,14 @@ Partial Module IxvoTec
         If b.ServerType = FbServerType.Embedded AndAlso Not IO.File.Exists(b.Database) Then
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(b.Database))
             FbConnection.CreateDatabase(cs, 8192, True, False)
+        ElseIf b.ServerType <> FbServerType.Embedded Then
+            Try
+                Using Probe As New FbConnection(cs)
+                    Probe.Open()
+                End Using
+            Catch ex As FbException When ex.ErrorCode = 335544344
+                FbConnection.CreateDatabase(cs, 8192, True, False)
+            End Try
         End If
         Dim con As New FbConnection(cs)
         con.Open()

@@ -10,6 +10,8 @@ Public Class DatenbankTests
         Assert.True(FBExistsTable("CSIINVENTUR", Nothing))
         Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
         Assert.Equal(3, FBGetProgrammParameter("DBVERSION", FBProgramParameterType.INTEGER, "APPPARAMETER"))
+        Assert.True(FBArtikelLagerDBOeffnen())
+        Assert.True(FBExistsTable("CSIARTIKEL", FB_CON_ArtikelLager) And FBExistsTable("CSILAGER", FB_CON_ArtikelLager))
 
         FBSetProgrammParameter("ARTIKUEBERNEHMENUSED", FBProgramParameterType.STRING, "ARTIKEL.ArtNr", "APPPARAMETER")
         FBHashProgrammParameter.Clear()
@@ -35,5 +37,29 @@ Public Class DatenbankTests
         Assert.True(FBExecuteQueryWithParameter(cmd).Result)
         Assert.Equal(2.5, FBGetOneDoubleValue("SELECT SUM(MGE) FROM CSIINVENTUR WHERE ID = 1"))
         Assert.True(FBGetOneDateValue("SELECT MIN(CHANGETIME) FROM CSIINVENTUR", #1/1/1900#, Nothing) > Now.AddMinutes(-5))
+    End Sub
+
+    <Fact>
+    Public Sub MitIniDateiArbeitetDasProgrammAufDemFirebirdServer()
+        Dim Ini As String = IO.Path.Combine(Testumgebung.Neu(), "Datenbank", "IxvoTec.INI")
+        IO.File.WriteAllText(Ini, "[Database]" & vbNewLine & "FBServer=localhost" & vbNewLine)
+        FBConnection.Close()
+        FB_Database_Connectionstring()
+        Assert.Equal("IXVOTEC", FBcsb.Database)
+        Assert.Equal("localhost", FBcsb.DataSource)
+        Try
+            FbConnection.DropDatabase(FBcsb.ToString)
+        Catch
+        End Try
+        Assert.True(FBConnectToDatabase(FBcsb.ToString), IxvoTec.Meldung)
+        Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
+        Assert.True(FBArtikelLagerDBOeffnen())
+        Assert.Equal("CSIARTIKELLAGER", FBcsb_ArtikelLager.Database)
+        Assert.True(FBExistsTable("CSILAGER", FB_CON_ArtikelLager))
+        FB_CON_ArtikelLager.Close()
+        FBConnection.Close()
+        FbConnection.ClearAllPools()
+        FbConnection.DropDatabase(FBcsb_ArtikelLager.ToString)
+        FbConnection.DropDatabase(FBcsb.ToString)
     End Sub
 End Class

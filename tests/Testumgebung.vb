@@ -27,6 +27,8 @@ Friend Module Testumgebung
         Environment.SetEnvironmentVariable("BPNT_DATA", Daten)
         BPAPP_ComObject_loeschen(False)
         If FBConnection IsNot Nothing Then FBConnection.Close()
+        If FB_CON_ArtikelLager IsNot Nothing Then FB_CON_ArtikelLager.Close()
+        FB_CON_ArtikelLager = Nothing
         FBHashProgrammParameter.Clear()
         Meldungen.Clear()
         Dialoge.Clear()
