@@ -79,6 +79,8 @@ Public Class FrmNummernblock
             Case Keys.Delete, Keys.Escape
                 CmdLöschen_Click(CmdLöschen, EventArgs.Empty)
             Case Keys.Enter
+                ' The Enter key's release reaches the counting form's barcode field; the tag lets it pass there once.
+                If Zielformular() IsNot Nothing Then Zielformular().TxtBarCd.Tag = "PANELENTER"
                 CmdEnter_Click(CmdEnter, EventArgs.Empty)
             Case Else
                 Return MyBase.ProcessCmdKey(msg, keyData)

@@ -94,10 +94,6 @@ Public Class FrmInventur
 
                     End If
 
-                    If Panel.Visible Then
-
-                    Else
-
                         ' Enter ends scanner input. The flag is cleared before TxtBarCd_KeyUp
                         ' runs, so that handler treats this Enter as a lookup.
                         Barcode_wird_gerade_gelesen = False
@@ -105,8 +101,6 @@ Public Class FrmInventur
                         TxtBarCd.Text = TxtBarCd.Text.Replace(BarcodeSuffix, "")
 
                         Protokoll.WriteEntry("Das Einlesen vom Barcodescanner ist beendet. - Inhalt vom Textfeld: " & TxtBarCd.Text, 999)
-
-                    End If
 
                 End If
 
@@ -884,7 +878,7 @@ Weiter:
                 Else
 
                     AktPreis = StringNOTDBNull(FBDataset.Tables("CSIARTIKEL").Rows(0).Item("VK0PREIS"), "")
-                    LblPreis_und_Einheit.Text = Format(Val(AktPreis), "0.00")
+                    LblPreis_und_Einheit.Text = Format(Val(AktPreis.Replace(",", ".")), "0.00")
 
                     If ArtEinh <> "" Then
 

@@ -73,6 +73,8 @@ Friend Module Testumgebung
                 Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 Dim Knoepfe = f.Controls.OfType(Of Button).ToList
                 Dim Knopf = If(Knoepfe.FirstOrDefault(Function(b) b.DialogResult = Antwort), Knoepfe.FirstOrDefault)
+                ' Mono's message box buttons carry no DialogResult; their texts are the result names (Yes, No, ...).
+                Knopf = If(Knoepfe.FirstOrDefault(Function(b) b.Text = Antwort.ToString), Knopf)
                 If Knopf Is Nothing Then f.Close() Else Knopf.PerformClick()
             Else
                 For Each d In Dialoge.ToList
