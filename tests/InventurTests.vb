@@ -78,23 +78,6 @@ Public Class InventurTests
         Testumgebung.Warten(100)
     End Sub
 
-    <Fact>
-    Public Sub NamenPflichtOhneArtikelAllesGesperrt()
-        Dim h = Hauptfenster()
-        h.txtWerZaehlt.Text = ""
-        h.cmdInventur.PerformClick()
-        Assert.Contains("Zählt", Testumgebung.Meldungen.Single, StringComparison.OrdinalIgnoreCase)
-        Assert.Same(h.txtWerZaehlt, h.ActiveControl)
-        Assert.False(FormIsLoaded("frmInventur"))
-
-        Dim f = Oeffnen(h)
-        Assert.Contains("Keine Daten", Hinweise.Single)
-        Assert.False(f.TxtBarCd.Enabled)
-        Assert.False(f.LBoxLager.Enabled)
-        Assert.False(f.CmdManuell.Enabled)
-        Schliessen(f)
-    End Sub
-
     Private Sub Einstellung(Name As String, Wert As Object)
         FBSetProgrammParameter(Name, If(TypeOf Wert Is Boolean, FBProgramParameterType.BOOLEAN, FBProgramParameterType.STRING), Wert, "APPPARAMETER")
     End Sub
@@ -122,6 +105,23 @@ Public Class InventurTests
     Private Function Zelle(f As FrmInventur, Zeile As Integer, Spalte As Integer) As String
         Return f.DGV_CSIINVENTUR.Rows(Zeile).Cells(Spalte).Text
     End Function
+
+    <Fact>
+    Public Sub NamenPflichtOhneArtikelAllesGesperrt()
+        Dim h = Hauptfenster()
+        h.txtWerZaehlt.Text = ""
+        h.cmdInventur.PerformClick()
+        Assert.Contains("Zählt", Testumgebung.Meldungen.Single, StringComparison.OrdinalIgnoreCase)
+        Assert.Same(h.txtWerZaehlt, h.ActiveControl)
+        Assert.False(FormIsLoaded("frmInventur"))
+
+        Dim f = Oeffnen(h)
+        Assert.Contains("Keine Daten", Hinweise.Single)
+        Assert.False(f.TxtBarCd.Enabled)
+        Assert.False(f.LBoxLager.Enabled)
+        Assert.False(f.CmdManuell.Enabled)
+        Schliessen(f)
+    End Sub
 
     <Fact>
     Public Sub ScanZeigtArtikelMengeUndZaehlungLandetNeuesteZuerst()
