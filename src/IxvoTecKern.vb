@@ -241,7 +241,11 @@ Partial Module IxvoTec
             Dim Codec As Imaging.ImageCodecInfo = Imaging.ImageCodecInfo.GetImageEncoders.First(Function(c) c.FormatID = Imaging.ImageFormat.Jpeg.Guid)
             Dim Parameter As New Imaging.EncoderParameters(1)
             Parameter.Param(0) = New Imaging.EncoderParameter(Imaging.Encoder.Quality, CLng(Qualitaet))
-            Neu.Save(Ziel, Codec, Parameter)
+            ' Saved through .NET's file calls: GDI+ would take a backslash path as a file name outside Windows.
+            Using Strom As New IO.MemoryStream
+                Neu.Save(Strom, Codec, Parameter)
+                IO.File.WriteAllBytes(Ziel, Strom.ToArray)
+            End Using
         End Using
     End Sub
 End Module

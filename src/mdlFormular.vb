@@ -84,18 +84,15 @@ Public Module mdlFormular
                 For Each Spalte As DataGridViewColumn In dgv.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(s) s.DisplayIndex).ToList
                     If Not Reihenfolge.Contains(Spalte.Index) Then Reihenfolge.Add(Spalte.Index)
                 Next
-                ' Von hinten nach vorn: jede Spalte rückt nur nach rechts, die schon gesetzten bleiben stehen.
-                ' Manche Laufzeiten verschieben eine Spalte nur schrittweise: deshalb wiederholen, bis es passt.
-                For Durchgang As Integer = 0 To Reihenfolge.Count
-                    Dim Fertig As Boolean = True
-                    For Position As Integer = Reihenfolge.Count - 1 To 0 Step -1
-                        If Reihenfolge(Position) < 0 OrElse Reihenfolge(Position) >= dgv.Columns.Count Then Continue For
-                        If dgv.Columns(Reihenfolge(Position)).DisplayIndex <> Position Then
-                            dgv.Columns(Reihenfolge(Position)).DisplayIndex = Position
-                            Fertig = False
-                        End If
-                    Next
-                    If Fertig Then Exit For
+                ' Jede Spalte der Reihe nach ans Ende: Mono nimmt dafür jede Zahl ab Count (gleiche Zahlen
+                ' ordnet es nach dem Spaltenindex, ohne die anderen zu verschieben), .NET nur Count - 1.
+                For Each Spaltenindex As Integer In Reihenfolge
+                    If Spaltenindex < 0 OrElse Spaltenindex >= dgv.Columns.Count Then Continue For
+                    Try
+                        dgv.Columns(Spaltenindex).DisplayIndex = dgv.Columns.Count
+                    Catch ex As ArgumentOutOfRangeException
+                        dgv.Columns(Spaltenindex).DisplayIndex = dgv.Columns.Count - 1
+                    End Try
                 Next
             End If
         Catch ex As Exception
