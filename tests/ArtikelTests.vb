@@ -5,7 +5,6 @@ Imports IxvoTec
 ''' <summary>Loading the büro+ articles (FrmFillArticles) and the two table views, as the main window opens them.</summary>
 Public Class ArtikelTests
 
-    ''' <summary>Signs in to büro+ (licence state set by the test, behind the check) and opens the load form through the main window's button.</summary>
     ''' <summary>The program's default instances (My.Forms), as its own code reaches them.</summary>
     Private ReadOnly Property Formulare As Global.IxvoTec.My.MyProject.MyForms
         Get
@@ -13,8 +12,11 @@ Public Class ArtikelTests
         End Get
     End Property
 
-    Private Function LadeformularOeffnen() As FrmFillArticles
-        Testumgebung.Neu()
+    ''' <summary>Signs in to büro+ (the stand-in's data changed by Aendern first), sets the licence state (behind the check)
+    ''' and opens the load form through the main window's button.</summary>
+    Private Function LadeformularOeffnen(Optional Aendern As Func(Of String, String) = Nothing) As FrmFillArticles
+        Dim Daten As String = IO.Path.Combine(Testumgebung.Neu(), "buero.xml")
+        If Aendern IsNot Nothing Then IO.File.WriteAllText(Daten, Aendern(IO.File.ReadAllText(Daten)))
         FBArtikelLagerDBSchliessen()
         Testumgebung.BueroAnmelden()
         BPFelder_TabelleAnlegen()
@@ -38,28 +40,38 @@ Public Class ArtikelTests
 
     Private Sub Schliessen(f As Form)
         f.Close()
-        Formulare.FrmHauptForm.Hide()
+        Formulare.FrmHauptForm.Dispose()
     End Sub
 
     <Fact>
     Public Sub AlleArtikelMitGebindenUndLagernLaden()
-        Dim f = LadeformularOeffnen()
+        Dim Bild As String
+        Using b As New Drawing.Bitmap(560, 420), m As New IO.MemoryStream
+            b.Save(m, Drawing.Imaging.ImageFormat.Png)
+            Bild = Convert.ToBase64String(m.ToArray)
+        End Using
+        Dim f = LadeformularOeffnen(Function(x) x.Replace("ArtNr=""1001"" ", "ArtNr=""1001"" Bild=""" & Bild & """ "))
         Assert.Equal("büro+ Anzahl Artikel: 12 Anzahl Gebinde: 7", f.lblbPArtikelTabelle.Text)
         Assert.True(f.cmdArtikelundGebindeÜbernehmen.Enabled)
+        FBExecuteSQLNonQuery("INSERT INTO CSIARTIKEL (ARTNR, BARCD) SELECT ARTNR, 'alt' FROM (SELECT '9' AS ARTNR FROM RDB$DATABASE UNION SELECT '8' FROM RDB$DATABASE)", FB_CON_ArtikelLager, "")
         f.cmdAlleEinlesen.PerformClick()
         f.cmdArtikelundGebindeÜbernehmen.PerformClick()
         Assert.Equal("Einlesen fertig", f.LblFortschritt.Text)
         Assert.Equal("lokale Tabelle Anzahl Artikel (inkl. Gebinde): 19", f.LblLokaleTabelle.Text)
 
-        Dim a = Zeilen("select ARTNR, KUBEZ, BARCD, EINH, MENGENFAKTOR, BILD1, VK0PREIS from CSIARTIKEL order by ARTNR, MENGENFAKTOR, BARCD")
+        Dim a = Zeilen("select ARTNR, KUBEZ, BARCD, EINH, MENGENFAKTOR, BILD1, VK0PREIS, ID from CSIARTIKEL order by ARTNR, MENGENFAKTOR, BARCD")
         Assert.Equal(19, a.Rows.Count)
+        Assert.Equal(2, a.Rows.Cast(Of DataRow).Min(Function(x) CInt(x("ID")))) ' emptied, generator back at 1
         Dim r = a.Select("ARTNR='1000'")
         Assert.Equal({"Stk:1:4006381333931", "Karton:100:1006381333932", "Palette:2400:14006381333999"},
                      r.Select(Function(x) x("EINH") & ":" & x("MENGENFAKTOR") & ":" & x("BARCD")).ToArray)
         Assert.True(r.All(Function(x) CStr(x("KUBEZ")) = "Schraube M6x20" AndAlso CDbl(x("VK0PREIS")) = 0.12))
         Assert.True(IO.File.Exists(CStr(r(0)("BILD1"))))
         Assert.Equal("Pak", a.Select("ARTNR='2000' and MENGENFAKTOR=1")(0)("EINH"))
-        Assert.True(IsDBNull(a.Select("ARTNR='1001'")(0)("BILD1")))
+        Using b = Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(CStr(a.Select("ARTNR='1001'")(0)("BILD1")))))
+            Assert.Equal(New Drawing.Size(280, 210), b.Size)
+        End Using
+        Assert.True(IsDBNull(a.Select("ARTNR='1002'")(0)("BILD1")))
 
         Dim l = Zeilen("select ARTNR, LAGNR, BEZ, MGE from CSILAGER order by ARTNR, LAGNR")
         Assert.Equal(16, l.Rows.Count)
@@ -71,10 +83,12 @@ Public Class ArtikelTests
     Public Sub NurSeitDatumGeaenderteArtikelLaden()
         Dim f = LadeformularOeffnen()
         Assert.True(f.dtpArtikel_einlesen_ab.Enabled)
+        FBExecuteSQLNonQuery("INSERT INTO CSIARTIKEL (ARTNR, BARCD, MENGENFAKTOR) SELECT ARTNR, 'alt', 1 FROM (SELECT '1000' AS ARTNR FROM RDB$DATABASE UNION SELECT '3000' FROM RDB$DATABASE)", FB_CON_ArtikelLager, "")
         f.dtpArtikel_einlesen_ab.Value = New Date(2026, 10, 1)
         f.cmdArtikelundGebindeÜbernehmen.PerformClick()
         Assert.Equal("Einlesen fertig", f.LblFortschritt.Text)
-        Assert.Equal({"2002:1", "2002:100", "3000:1"}, Zeilen("select ARTNR, MENGENFAKTOR from CSIARTIKEL order by ARTNR, MENGENFAKTOR").Rows.Cast(Of DataRow).Select(Function(x) x(0) & ":" & x(1)).ToArray)
+        Assert.Equal({"1000:alt:1", "1000:1006381333932:100", "1000:14006381333999:2400", "2002:4012345000035:1", "2002:1012345000036:100", "3000:4098765000019:1"},
+                     Zeilen("select ARTNR, BARCD, MENGENFAKTOR from CSIARTIKEL order by ARTNR, MENGENFAKTOR").Rows.Cast(Of DataRow).Select(Function(x) x(0) & ":" & x(1) & ":" & x(2)).ToArray)
         Assert.Equal(3, Zeilen("select * from CSILAGER").Rows.Count)
         Schliessen(f)
     End Sub
@@ -119,22 +133,22 @@ Public Class ArtikelTests
     <Fact>
     Public Sub ArtikeltabelleZeigtBegrenztUndStelltLayoutWiederHer()
         TabellenVorbereiten("EXECUTE BLOCK AS DECLARE i INTEGER = 0; BEGIN WHILE (i < 1005) DO BEGIN INSERT INTO CSIARTIKEL (ARTNR, BARCD, EINH) VALUES (:i, :i, 'Stk'); i = i + 1; END END")
-        Dim Zeilen As New List(Of Integer), Status As New List(Of String), Datum As String = "", Taste As New List(Of Boolean)
+        Dim Reihen As New List(Of Integer), Status As New List(Of String), Datum As String = "", Taste As New List(Of Boolean)
         Dim Vorher As String = "", Nachher As String = "", Groesse As Drawing.Rectangle, Breite As Integer
         TabelleZeigen(Formulare.FrmHauptForm.cmdViewLocalArticles,
                       Sub(f, dgv)
                           Dim t = DirectCast(f, FrmArtikeltabelle)
-                          Zeilen.Add(dgv.Rows.Count) : Status.Add(t.DGVCSIArtikel.StatusRowText)
+                          Reihen.Add(dgv.Rows.Count) : Status.Add(t.DGVCSIArtikel.StatusRowText)
                           For Each z In "5a"
                               Dim k As New KeyPressEventArgs(z)
                               t.GetType.GetMethod("TxtSQL_Limiter_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {t.TxtSQL_Limiter, k})
                               Taste.Add(k.Handled)
                           Next
                           t.CmdNoLimit.PerformClick()
-                          Zeilen.Add(dgv.Rows.Count) : Status.Add(t.DGVCSIArtikel.StatusRowText)
+                          Reihen.Add(dgv.Rows.Count) : Status.Add(t.DGVCSIArtikel.StatusRowText)
                           t.txtSQLQuery.Text = "Select first 3 * from CSIARTIKEL where EINH = 'Stk';"
                           t.Cmdausführen.PerformClick()
-                          Zeilen.Add(dgv.Rows.Count)
+                          Reihen.Add(dgv.Rows.Count)
                           Datum = CStr(dgv.Rows(0).Cells("CHANGETIME").FormattedValue)
                           f.SetBounds(20, 30, 700, 500)
                           dgv.Columns("ARTNR").Width = 222
@@ -147,12 +161,12 @@ Public Class ArtikelTests
         TabelleZeigen(Formulare.FrmHauptForm.cmdViewLocalArticles,
                       Sub(f, dgv)
                           Groesse = f.Bounds
-                          Zeilen.Add(dgv.Rows.Count)
+                          Reihen.Add(dgv.Rows.Count)
                           Breite = dgv.Columns("ARTNR").Width
                           Nachher = Reihenfolge(dgv)
                       End Sub)
-        Formulare.FrmHauptForm.Hide()
-        Assert.Equal({1000, 1005, 3, 1000}, Zeilen)
+        Formulare.FrmHauptForm.Dispose()
+        Assert.Equal({1000, 1005, 3, 1000}, Reihen)
         Assert.Equal({"Anzahl: 1000 / 1005", "Anzahl: 1005 / 1005"}, Status)
         Assert.Equal({False, True}, Taste)
         Assert.Matches("^\d\d\.\d\d\.\d{4} \d\d:\d\d:\d\d", Datum)
@@ -160,6 +174,84 @@ Public Class ArtikelTests
         Assert.Equal(222, Breite)
         Assert.StartsWith("KUBEZ,", Vorher)
         Assert.Equal(Vorher, Nachher)
+    End Sub
+
+    <Fact>
+    Public Sub LagertabelleZeigtZeilenUndStelltLayoutWiederHer()
+        TabellenVorbereiten("EXECUTE BLOCK AS BEGIN INSERT INTO CSILAGER (ARTNR, LAGNR, BEZ, MGE) VALUES ('1000', '1', 'Hauptlager', 10); INSERT INTO CSILAGER (ARTNR, LAGNR, BEZ, MGE) VALUES ('1000', '2', 'Außenlager', 15); INSERT INTO CSILAGER (ARTNR, LAGNR, BEZ, MGE) VALUES ('1001', '1', 'Hauptlager', 20); END")
+        Dim Reihen As New List(Of Integer), Status As String = "", Datum As String = ""
+        Dim Vorher As String = "", Nachher As String = "", Groesse As Drawing.Rectangle, Breite As Integer
+        TabelleZeigen(Formulare.FrmHauptForm.cmdViewLocalLager,
+                      Sub(f, dgv)
+                          Dim t = DirectCast(f, FrmLagertabelle)
+                          Reihen.Add(dgv.Rows.Count) : Status = t.DGVCSILager.StatusRowText
+                          Datum = CStr(dgv.Rows(0).Cells("CHANGETIME").FormattedValue)
+                          t.TxtSQLQuery.Text = "Select * from CSILAGER where LAGNR = '2';"
+                          t.Cmdausführen.PerformClick()
+                          Reihen.Add(dgv.Rows.Count)
+                          f.SetBounds(40, 50, 640, 480)
+                          dgv.Columns("BEZ").Width = 111
+                          For Each c In dgv.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(x) If(x.Name = "MGE", -1, x.DisplayIndex)).ToList
+                              c.DisplayIndex = dgv.Columns.Count
+                          Next
+                          Vorher = Reihenfolge(dgv)
+                      End Sub)
+        TabelleZeigen(Formulare.FrmHauptForm.cmdViewLocalLager,
+                      Sub(f, dgv)
+                          Groesse = f.Bounds
+                          Reihen.Add(dgv.Rows.Count)
+                          Breite = dgv.Columns("BEZ").Width
+                          Nachher = Reihenfolge(dgv)
+                      End Sub)
+        Formulare.FrmHauptForm.Dispose()
+        Assert.Equal({3, 1, 3}, Reihen)
+        Assert.Equal("Anzahl: 3 / 3", Status)
+        Assert.Matches("^\d\d\.\d\d\.\d{4} \d\d:\d\d:\d\d", Datum)
+        Assert.Equal(New Drawing.Rectangle(40, 50, 640, 480), Groesse)
+        Assert.Equal(111, Breite)
+        Assert.StartsWith("MGE,", Vorher)
+        Assert.Equal(Vorher, Nachher)
+    End Sub
+
+    <Fact>
+    Public Sub RegelFehlerhafteZuweisungUndDoppelteBarcodes()
+        Dim f = LadeformularOeffnen(Function(x) x.Replace("BarCd=""4006381333948""", "BarCd=""4006381333931"""))
+        FBSetProgrammParameter("ARTIKUEBERNEHMEN", FBProgramParameterType.STRING, "ARTIKEL.Vk0Preis < 100", "APPPARAMETER")
+        FBSetProgrammParameter("ARTIKUEBERNEHMENUSED", FBProgramParameterType.STRING, "ARTIKEL.Vk0Preis", "APPPARAMETER")
+        FBExecuteSQLNonQuery("UPDATE FELDZUWEISUNGEN SET FELDZUWEISUNG = 'ARTIKEL.Vk0Preis / 0' WHERE FELDNAME = 'VK0PREIS'", Nothing, "")
+        Dim Rot As String = ""
+        Testumgebung.Dialoge.Add(Function(d)
+                                     If Not TypeOf d Is FrmMessagebox OrElse d.BackColor <> Drawing.Color.Red Then Return False
+                                     Rot = DirectCast(d, FrmMessagebox).LblMessage.Text
+                                     DirectCast(d, FrmMessagebox).CmdOK.PerformClick()
+                                     Return True
+                                 End Function)
+        f.cmdAlleEinlesen.PerformClick()
+        f.cmdArtikelundGebindeÜbernehmen.PerformClick()
+        Assert.True(Testumgebung.WartenBis(Function() Rot <> ""))
+        Assert.Contains("4006381333931", Rot)
+        Dim a = Zeilen("select ARTNR, BARCD, VK0PREIS, KUBEZ from CSIARTIKEL where MENGENFAKTOR = 1 order by ARTNR")
+        Assert.Equal({"1002", "1003", "1004", "1005", "2000", "2001", "2002", "3001", "3002"}, a.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ARTNR"))).ToArray)
+        Assert.True(a.Rows.Cast(Of DataRow).All(Function(r) IsDBNull(r("VK0PREIS")) AndAlso Not IsDBNull(r("KUBEZ"))))
+        Schliessen(f)
+    End Sub
+
+    <Fact>
+    Public Sub AbbruchBeendetDasLaden()
+        Dim f = LadeformularOeffnen()
+        Dim Anzeige As New List(Of String)
+        AddHandler f.BGWArtikelladen.ProgressChanged, Sub(o, e)
+                                                           Anzeige.Add(f.LblFortschritt.Text & " " & f.PBarFortschritt.Value)
+                                                           If Anzeige.Count = 1 Then f.CmdAbbruch.PerformClick()
+                                                       End Sub
+        f.cmdAlleEinlesen.PerformClick()
+        f.cmdArtikelundGebindeÜbernehmen.PerformClick()
+        Assert.Equal(BGW_Status.ABBRUCH, BGWUP_Artikel_Status)
+        Assert.Contains("Artikeldaten werden synchronisiert. 1/12 8", Anzeige)
+        Assert.False(f.LblFortschritt.Visible)
+        Assert.False(f.CmdAbbruch.Visible)
+        Assert.InRange(Zeilen("select * from CSIARTIKEL").Rows.Count, 1, 11)
+        Schliessen(f)
     End Sub
 
 End Class
