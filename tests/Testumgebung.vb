@@ -26,6 +26,7 @@ Friend Module Testumgebung
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "buero.xml"), Daten)
         Environment.SetEnvironmentVariable("BPNT_DATA", Daten)
         BPAPP_ComObject_loeschen(False)
+        BPAnmeldung = False
         If FBConnection IsNot Nothing Then FBConnection.Close()
         If FB_CON_ArtikelLager IsNot Nothing Then FB_CON_ArtikelLager.Close()
         FB_CON_ArtikelLager = Nothing
@@ -45,7 +46,9 @@ Friend Module Testumgebung
     ''' <summary>Signs in to the büro+ stand-in as the login does and opens its tables.</summary>
     Friend Sub BueroAnmelden()
         If Not BPInitialisieren("Admin", "geheim", "DEMO", "Muster GmbH", "IxvoTec") Then Throw New Exception(IxvoTec.Meldung)
+        BPFelder_TabelleAnlegen()
         BP_Tabellen_Initialisieren()
+        BPAnmeldung = True
     End Sub
 
     ''' <summary>Lets the message loop run for the given time (shown forms, timers, workers' reports).</summary>
