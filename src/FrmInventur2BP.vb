@@ -104,7 +104,7 @@ Public Class FrmInventur2BP
         '=====================================================
         CmdGestalten.Enabled = True
         cmdViewProtokoll.Enabled = True
-        CmdInventurDatenlöschen.Enabled = True
+        CmdInventurDatenlöschen.Enabled = Not CSILizenz.IST_DEMOVERSION
         grpBoxÜbernahme.Enabled = True
 
         '=====================================================
@@ -232,6 +232,7 @@ Public Class FrmInventur2BP
 
         DGV_CSIInventur.DataSource = FBDataset.Tables("CSIINVENTUR")
         DGV_CSIInventur.AutoBinding = True
+        DGVDarstellung()
     End Sub
 
     Private Sub RadHinzufügen_Click(sender As Object, e As EventArgs) Handles RadHinzufügen.Click
