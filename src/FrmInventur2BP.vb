@@ -390,6 +390,7 @@ Public Class FrmInventur2BP
         Dim Counter As Integer = 0
 
         Dim Rekordanzahl As Integer
+        Dim Uebertragen As New List(Of String)
 
         '===========================================================
         'Initialisierung der Fortschrittsanzeige
@@ -412,7 +413,7 @@ Public Class FrmInventur2BP
         ' This query has no first/skip clause, unlike the grid query. The transfer therefore
         ' writes every row from the chosen date onward, whatever the grid limit shows. Rows are
         ' summed per article, warehouse, KUBEZ, counter, recorder and device, so one
-        ' article/warehouse pair can appear in several rows.
+        ' article/warehouse pair can appear in several rows; the later ones are added to the first.
         wo = "SELECT " & vbNewLine
         wo = wo & " CSIINVENTUR.ARTNR as ARTNR,"
         wo = wo & " CSIINVENTUR.LAGNR as LAGNR,"
@@ -477,7 +478,7 @@ Public Class FrmInventur2BP
                     HiBemerkung = HiBemerkung & "Gerät: " & StringNOTDBNull(row("TabletBez"), "") & vbNewLine
                 End If
 
-                If Hinzufügen Then
+                If Hinzufügen Or Uebertragen.Contains(ArtNr & "|" & LagNr) Then
                     'Menge aufaddieren - Menge immer aufaddieren (ist von der Rekordanzahl ungleich 0)
                     InherezeugteMenge = (DoubleNOTDBNull(BPLager.Fields("InvMge").Value, 0) + DoubleNOTDBNull(row("MENGE"), 0))
                     If StringNOTDBNull(BPLager.Fields("Info").Text, "").Trim <> "" Then
@@ -503,6 +504,7 @@ Public Class FrmInventur2BP
                     BPLager.Fields("Info").Text = HiBemerkung
                 End If
                 BPLager.Post()
+                Uebertragen.Add(ArtNr & "|" & LagNr)
             Else
                 Meldung = "Zu dem Artikel: " & ArtNr & " mit dem Lager: " & LagNr & " kann kein Lager im büro+ gefunden werden - Menge: " & DoubleNOTDBNull(row("MENGE"), 0).ToString & " wurde nicht eingetragen."
                 'Aufbau eines Log

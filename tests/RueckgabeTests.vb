@@ -90,13 +90,15 @@ Public Class RueckgabeTests
     End Sub
 
     <Fact>
-    Public Sub ZeileOhneLagersatzKommtInDieStatistik()
+    Public Sub UeberschreibenNimmtAlleZaehlerEinesLagersatzesZeileOhneLagersatzKommtInDieStatistik()
         Dim Ordner = Neu()
         Zaehlung("1001", "2", 5)
         Zaehlung("1002", "1", 1)
+        Zaehlung("1002", "1", 2, "Moritz")
         Dim f = Oeffnen()
         f.cmdÜbernahme.PerformClick()
-        Assert.Equal(1.0, Lagersatz("1002", "1").Fields("InvMge").Value)
+        Assert.Equal(3.0, Lagersatz("1002", "1").Fields("InvMge").Value)
+        Assert.Contains("Zähler:Moritz", Lagersatz("1002", "1").Fields("Info").Text)
         Dim Datei = IO.Directory.GetFiles(IO.Path.Combine(Ordner, "Protokoll"), "Inventurstatistik*.txt").Single
         Assert.Contains("1001 in Lager: 2 mit Menge: 5", IO.File.ReadAllText(Datei))
         Assert.DoesNotContain("1002", IO.File.ReadAllText(Datei))
