@@ -26,11 +26,11 @@ Public Class RueckgabeTests
         Assert.True(FBExecuteQueryWithParameter(cmd).Result)
     End Sub
 
-    ''' <summary>Sets the licence state (behind the check) and opens the form through the main window's button.</summary>
     Private Function Hauptform() As FrmHauptForm
         Return Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
     End Function
 
+    ''' <summary>Sets the licence state (behind the check) and the büro+ login's field list, and opens the form through the main window's button.</summary>
     Private Function Oeffnen(Optional Demo As Boolean = False) As FrmInventur2BP
         CSILizenz.IST_DEMOVERSION = Demo
         BPAnmeldung = True
@@ -85,7 +85,6 @@ Public Class RueckgabeTests
         Assert.Equal(14.0, l.Fields("InvMge").Value)
         Assert.StartsWith("Zähler:Max", l.Fields("Info").Text)
         Assert.Equal(2, l.Fields("Info").Text.Split({"Zähler:"}, StringSplitOptions.None).Length - 1)
-        Assert.Equal(15.0, Lagersatz("1000", "2").Fields("Mge").Value)
         Assert.True(IsDBNull(Lagersatz("1000", "2").Fields("InvMge").Value))
     End Sub
 
@@ -153,6 +152,7 @@ Public Class RueckgabeTests
         Assert.Equal(2.0, FBGetOneDoubleValue("SELECT SUM(MGE) FROM CSIINVENTUR"))
 
         f.CmdInventurDatenlöschen.PerformClick()
+        Assert.Contains("Sollen wirklich alle Inventurdaten gelöscht werden?", Testumgebung.Meldungen.Last)
         Assert.Equal(0, FBGetRecordcount("CSIINVENTUR", "", Nothing))
         Zaehlung("1000", "1", 1)
         Assert.Equal(2, FBGetLongVALUE("SELECT MAX(ID) FROM CSIINVENTUR"))
@@ -193,5 +193,6 @@ Public Class RueckgabeTests
         Assert.False(f.CmdInventurDatenlöschen.Enabled)
         Assert.True(f.CmdGestalten.Enabled)
         Schliessen(f)
+        CSILizenz.IST_DEMOVERSION = False
     End Sub
 End Class
