@@ -25,6 +25,10 @@ Friend Module Testumgebung
         Dim Daten As String = IO.Path.Combine(Ordner, "buero.xml")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "buero.xml"), Daten)
         Environment.SetEnvironmentVariable("BPNT_DATA", Daten)
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        AnzeigeFormular = Nothing
         BPAPP_ComObject_loeschen(False)
         BPAnmeldung = False
         If FBConnection IsNot Nothing Then FBConnection.Close()
