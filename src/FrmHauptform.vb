@@ -30,6 +30,8 @@ Public Class FrmHauptForm
             If Me.Width < 400 Then Me.Width = 400
             If Me.Left < 0 Then Me.Left = 0
             If Me.Top < 0 Then Me.Top = 0
+            ' Mono does not apply MinimumSize when Height/Width are set in code, Windows does.
+            Me.Size = New Size(Math.Max(Me.Width, Me.MinimumSize.Width), Math.Max(Me.Height, Me.MinimumSize.Height))
 
             If IsIde() = False Then
                 cmdDiag.Visible = False
@@ -279,7 +281,7 @@ Public Class FrmHauptForm
             ' An open count is ended through its own exit button, so its closing logic runs. The
             ' quit prompt is not shown in that case.
             If FormIsLoaded("frmInventur") Then
-                FrmInventur.CmdExit.PerformClick()
+                DirectCast(AnzeigeFormular, FrmInventur).CmdExit.PerformClick()
                 Exit Sub
             End If
 

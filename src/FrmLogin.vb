@@ -367,7 +367,10 @@ Public Class FrmLogin
 
     fiBackup.FileName = CommonAppDataFolder
     fiBackup.WindowStyle = ProcessWindowStyle.Normal
-    System.Diagnostics.Process.Start(fiBackup)
+    Try
+      System.Diagnostics.Process.Start(fiBackup)
+    Catch ex As Exception
+    End Try
     MessageBox.Show(Meldung, "Datensicherung",
                     MessageBoxButtons.OK, MessageBoxIcon.Information,
                     MessageBoxDefaultButton.Button1, CType(0, MessageBoxOptions), False)
@@ -379,7 +382,10 @@ Public Class FrmLogin
 
     fiLizenzOrdner.FileName = CommonAppDataFolder & "\Lizenz"
     fiLizenzOrdner.WindowStyle = ProcessWindowStyle.Normal
-    System.Diagnostics.Process.Start(fiLizenzOrdner)
+    Try
+      System.Diagnostics.Process.Start(fiLizenzOrdner)
+    Catch ex As Exception
+    End Try
   End Sub
 
   Public Sub ToolTipSetzen()
