@@ -45,15 +45,25 @@ Public Class StartTests
         For Each Datei In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
             If {".dll", ".exe", ".config", ".xml"}.Contains(IO.Path.GetExtension(Datei)) Then IO.File.Copy(Datei, IO.Path.Combine(Ordner, IO.Path.GetFileName(Datei)))
         Next
-        Dim Programm = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(Ordner, "IxvoTec.exe") & """") With {.UseShellExecute = False})
+        ' Started as the README says, through a copy of Mono under the program's name.
+        IO.File.Copy("/usr/bin/mono", IO.Path.Combine(Ordner, "IxvoTec"))
+        Dim Starten = Function() Process.Start(New ProcessStartInfo(IO.Path.Combine(Ordner, "IxvoTec"), """" & IO.Path.Combine(Ordner, "IxvoTec.exe") & """") With {.UseShellExecute = False})
+        Dim Programm = Starten()
+        Dim Zweites As Process = Nothing
         Try
             Assert.True(Testumgebung.WartenBis(Function() IO.File.Exists(IO.Path.Combine(Ordner, "Datenbank", "IxvoTec.FDB"))))
             Dim Log As String = IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(Ordner, "Protokoll"), "Protokoll " & Today.ToString("dd.MM.yyyy") & " *.txt").Single)
             Assert.Contains("Programmversion: " & GetProgrammversion(True), Log)
             Assert.Contains("büro+ Wert: *7201*", Log)
             Assert.Contains("Embedded Datenbank wird verwendet", Log)
+            ' A second copy shows its message (and waits for OK) before it writes a log of its own.
+            Zweites = Starten()
+            Testumgebung.Warten(5000)
+            Assert.False(Zweites.HasExited)
+            Assert.Single(IO.Directory.GetFiles(IO.Path.Combine(Ordner, "Protokoll"), "*.txt"))
         Finally
             Programm.Kill()
+            If Zweites IsNot Nothing Then Zweites.Kill()
         End Try
     End Sub
 
