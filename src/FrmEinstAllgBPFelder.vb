@@ -68,6 +68,7 @@ Public Class FrmEinstAllgBPFelder
             Dim cmd As FbCommand = Nothing
             Select Case r.RowState
                 Case DataRowState.Added
+                    If Wert(r("TABELLE")) = "" AndAlso Wert(r("FELDNAME")) = "" Then Continue For
                     cmd = New FbCommand("INSERT INTO BPFELDER (ID, TABELLE, FELDNAME) VALUES (@ID, @TABELLE, @FELDNAME)")
                     cmd.Parameters.AddWithValue("@ID", r("ID"))
                     cmd.Parameters.AddWithValue("@TABELLE", Wert(r("TABELLE")))

@@ -40,7 +40,7 @@ Public Class FrmEinstAllgBarcodescanner
         End If
 
 
-        Pure_Formularfelder_Schreiben(Me, "APPPARAMETER", Nothing, Nothing)
+        If e.Cancel = False Then Pure_Formularfelder_Schreiben(Me, "APPPARAMETER", Nothing, Nothing)
 
 
     End Sub

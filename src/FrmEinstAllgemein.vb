@@ -31,6 +31,8 @@ Public Class FrmEinstAllgemein
 
         Try
             If (IsNothing(Einstform) = False) Then Einstform.Close()
+            ' A page that refused to close (e.g. invalid scanner characters) stays the shown page.
+            If (IsNothing(Einstform) = False) AndAlso Not Einstform.IsDisposed Then Exit Sub
         Catch ex As Exception
 
         End Try

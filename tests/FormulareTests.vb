@@ -1,0 +1,153 @@
+Imports System.Windows.Forms
+Imports IxvoTec
+
+''' <summary>The missing forms, each from its caller: magnifier, number pad, update check, change log, SQL page.</summary>
+Public Class FormulareTests
+
+    ''' <summary>The settings window as the main window's menu opens it.</summary>
+    Friend Shared Function EinstellungenOeffnen() As FrmEinstAllgemein
+        Testumgebung.Neu()
+        Testumgebung.BueroAnmelden()
+        Dim Haupt = Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
+        Haupt.Show()
+        Haupt.ToolStripMenuItemKonfigurationEinstellungen.PerformClick()
+        Testumgebung.Warten(300)
+        Return CType(AnzeigeFormular, FrmEinstAllgemein)
+    End Function
+
+    ''' <summary>Raises a control's KeyDown as a key press would, through every handler the program attached.</summary>
+    Friend Shared Sub Taste(c As Control, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)})
+    End Sub
+
+    <Fact>
+    Public Sub F2OeffnetDieFeldlupeUndOKSchreibtDenTextZurueck()
+        Dim Einst = EinstellungenOeffnen()
+        Einst.CmdSync_Artikel_Upload.PerformClick()
+        Dim Seite = CType(Einstform, FrmEinstSyncArtikUpload)
+        Testumgebung.Warten(300)
+        Dim Gesehen As String = Nothing
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmFeldlupe Then Return False
+                                     Dim l = CType(f, FrmFeldlupe)
+                                     Gesehen = l.txtFeld.Text
+                                     l.txtFeld.Text = "ARTIKEL.ArtNr + ""-X"""
+                                     l.CmdOK.PerformClick()
+                                     Return True
+                                 End Function)
+        Dim Vorher As String = Seite.txtFeldzuweisung.Text
+        Taste(Seite.txtFeldzuweisung, Keys.F2)
+        Assert.Equal(Vorher, Gesehen)
+        Assert.Equal("ARTIKEL.ArtNr + ""-X""", Seite.txtFeldzuweisung.Text)
+        Einst.CmdExit.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub NummernblockSchreibtInDasZaehlformularDasIhnOeffnete()
+        Testumgebung.Neu()
+        Dim Haupt = Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
+        Haupt.Show()
+        Testumgebung.Dialoge.Add(Function(f) TypeOf f Is FrmMessagebox AndAlso Schliessen(f))
+        Dim Inv As New FrmInventur With {.TopLevel = False, .Parent = Haupt, .FormBorderStyle = FormBorderStyle.None}
+        Inv.Show()
+        Testumgebung.Warten(300)
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmNummernblock Then Return False
+                                     Dim n = CType(f, FrmNummernblock)
+                                     n.Cmd0.PerformClick() : n.Cmd4.PerformClick() : n.CmdKomma.PerformClick() : n.Cmd5.PerformClick()
+                                     n.CmdEnter.PerformClick()
+                                     Return True
+                                 End Function)
+        Inv.TxtMge.Text = "7"
+        Inv.CmdManuell.Enabled = True ' as after a recognised article (scanning itself: the counting screen's tests)
+        Inv.CmdManuell.PerformClick()
+        Assert.Equal("4,5", Inv.TxtMge.Text)
+        Inv.Close()
+    End Sub
+
+    Private Shared Function Schliessen(f As Form) As Boolean
+        f.Close()
+        Return True
+    End Function
+
+    ''' <summary>Starts the stand-in update server on a free local port and routes the program's update requests to it (the proxy setting).</summary>
+    Private Shared Function UpdateserverStarten(Version As String) As Diagnostics.Process
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim Port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim psi As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ " & Port) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        psi.EnvironmentVariables("UPDATESERVER_HOST") = "+"
+        psi.EnvironmentVariables("UPDATESERVER_VERSION") = Version
+        Dim p = Diagnostics.Process.Start(psi)
+        Assert.StartsWith("Ersatz-Updateserver", p.StandardOutput.ReadLine())
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("localhost", Port)
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub UpdatepruefungFindetNeuereVersionUndKeineBeiAktueller()
+        Testumgebung.Neu()
+        FBSetProgrammParameter("AutoCheckForOnlineupdate", FBProgramParameterType.BOOLEAN, True, "APPPARAMETER")
+        Dim Ergebnis As String = Nothing, Neuerungen As String = Nothing
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmCheckforUpdates Then Return False
+                                     Dim u = CType(f, FrmCheckforUpdates)
+                                     Ergebnis = u.LblErgebnis.Text
+                                     Neuerungen = u.TxtChangelog.Text
+                                     u.CmdOK.PerformClick()
+                                     Return True
+                                 End Function)
+        Dim Vorher = Net.WebRequest.DefaultWebProxy
+        Dim Server = UpdateserverStarten("2007")
+        Try
+            Dim Haupt As New FrmHauptForm
+            Haupt.Show()
+            Haupt.Dispose()
+            Assert.Contains("neue Version ist verfügbar: 2007", Ergebnis)
+            Assert.Contains("Beispieleintrag des Ersatz-Updateservers", Neuerungen)
+        Finally
+            Server.Kill()
+        End Try
+        Ergebnis = Nothing
+        Server = UpdateserverStarten("2006")
+        Try
+            Dim Haupt As New FrmHauptForm
+            Haupt.Show()
+            Haupt.Dispose()
+            Assert.Contains("IxvoTecVersion.php", Server.StandardOutput.ReadLine())
+            Assert.Null(Ergebnis)
+        Finally
+            Server.Kill()
+            Net.WebRequest.DefaultWebProxy = Vorher
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SqlSeiteNurMitRichtigemKennwortUndFuehrtSelectAus()
+        Dim Einst = EinstellungenOeffnen()
+        FBSetProgrammParameter("BPKENNWORT", FBProgramParameterType.PASSWORD, "geheim", "APPPARAMETER")
+        Einst.CmdReorg_FBsql.PerformClick()
+        Dim Seite = CType(Einstform, FrmEinstReorgFBSql)
+        Assert.False(Seite.CmdAusfuehren.Enabled)
+        Dim Eingaben As New Queue(Of String)({"falsch", "geheim"})
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmPasswordInputBox OrElse Eingaben.Count = 0 Then Return False
+                                     Dim k = CType(f, FrmPasswordInputBox)
+                                     k.TxtKennwort.Text = Eingaben.Dequeue()
+                                     k.BeginInvoke(Sub() k.CmdOK.PerformClick())
+                                     Return True
+                                 End Function)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Einst.PBoxCS, {EventArgs.Empty})
+        Assert.Contains("Das Kennwort ist falsch.", Testumgebung.Meldungen)
+        Assert.True(FrmEinstAllgemein.SQLFreischaltung)
+        Einst.CmdDatenbankzugriff_Automatik.PerformClick()
+        Einst.CmdReorg_FBsql.PerformClick()
+        Seite = CType(Einstform, FrmEinstReorgFBSql)
+        Seite.TxtSQL.Text = "SELECT PARAMETERNAME FROM APPPARAMETER WHERE PARAMETERNAME = 'BPKENNWORT'"
+        Seite.CmdAusfuehren.PerformClick()
+        Assert.Equal("1 Datensätze gelesen.", Seite.LblErgebnis.Text)
+        Einst.CmdExit.PerformClick()
+    End Sub
+End Class
