@@ -128,9 +128,11 @@ Public Class EinstellungenTests
         Dim Seite = CType(Einstform, FrmEinstSyncLagerUpload)
         Assert.True(Testumgebung.WartenBis(Function() Seite.DGVFelder.Enabled AndAlso Seite.ComboBPVorschauDemoLagerNr.BackColor = Drawing.Color.LightGreen))
         Dim LagNr As String = Seite.ComboBPVorschauDemoLagerNr.Text.Split(" "c)(0)
-        Seite.DGVFelder.Rows(2).Cells(1).Selected = True
-        Assert.Equal("LAGNR", Seite.lblFeldname.Text)
-        Assert.Equal(LagNr, Seite.lblVorschau.Text.ToUpper)
+        GetType(Control).GetMethod("OnMouseWheel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Seite.DGVFelder, {New MouseEventArgs(MouseButtons.None, 0, 10, 10, -120)})
+        Assert.Equal("ARTNR", Seite.lblFeldname.Text)
+        Assert.Equal(Seite.ComboBPVorschauDemoArtikNr.Text.Split(" "c)(0), Seite.lblVorschau.Text)
+        Seite.txtFeldzuweisung.Text = "LAGER.LagNr"
+        Assert.Equal(LagNr, Seite.lblVorschau.Text)
         Seite.txtFeldzuweisung.Text = "LAGER.Gibtsnicht"
         Assert.NotEqual(Drawing.Color.LightGreen, Seite.lblVorschau.BackColor)
         Einst.CmdExit.PerformClick()
