@@ -17,6 +17,8 @@ Public Class EinstellungenTests
         Assert.True(Seite.RadBereitsGescannt1.Checked)
         Seite.RadBereitsGescannt3.PerformClick()
         Seite.chkNoShowPrice.Checked = True
+        Seite.cmdKlang_OK_Play.PerformClick()
+        Assert.Equal("Kann die angegebene 'OK' Klangdatei nicht finden.", Testumgebung.Meldungen.Single)
         Einst.CmdExit.PerformClick()
         Assert.True(Haupt.Visible)
         Assert.Equal("fragen", Wert("BEREITSGESCANNT"))
@@ -107,7 +109,6 @@ Public Class EinstellungenTests
         Assert.Equal(Seite.LblVorschau.Text, Vorschau)
         Seite.DGVFelder.Rows(1).Cells(1).Selected = True
         Assert.Equal("BARCD", Seite.lblFeldname.Text)
-        Dim Zeile = FBDataset.Tables("FELDZUWEISUNGEN").Select("FELDNAME='ARTNR'")(0)
         FBFillDataset("PRUEFUNG", 110, "", "SELECT FELDZUWEISUNG, USEDIDENTIFIERS FROM FELDZUWEISUNGEN WHERE FELDNAME='ARTNR' AND ZIELTABELLE='CSIARTIKEL'", "", Nothing, Nothing)
         Assert.Equal("ARTIKEL.Gibtsnicht", FBDataset.Tables("PRUEFUNG").Rows(0)(0))
         Assert.Contains("ARTIKEL.Gibtsnicht", CStr(FBDataset.Tables("PRUEFUNG").Rows(0)(1)))
