@@ -74,12 +74,13 @@ Public Class EinstellungenTests
         Einst.CmdDatenbankzugriff_BPFelder.PerformClick()
         Dim Seite = CType(Einstform, FrmEinstAllgBPFelder)
         Dim t = CType(Seite.DGVBPFelder.DataSource, DataTable)
+        Dim Vorher As Integer = t.Rows.Count
         t.Rows.Add(Nothing, "ARTIKEL", "ArtNr")
         t.Rows.Add(Nothing, "ARTIKEL", "Gibtsnicht")
         Einst.CmdDatenbankzugriff_Automatik.PerformClick()
         Assert.Equal("Folgende Felder fehlen in " & BPProgrammversion & ":" & vbNewLine & "ARTIKEL.Gibtsnicht", BPFelder_Plausibelprüfung())
         Einst.CmdDatenbankzugriff_BPFelder.PerformClick()
-        Assert.Equal(2, CType(CType(Einstform, FrmEinstAllgBPFelder).DGVBPFelder.DataSource, DataTable).Rows.Count)
+        Assert.Equal(Vorher + 2, CType(CType(Einstform, FrmEinstAllgBPFelder).DGVBPFelder.DataSource, DataTable).Rows.Count)
         Einst.CmdExit.PerformClick()
     End Sub
 

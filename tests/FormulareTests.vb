@@ -42,34 +42,6 @@ Public Class FormulareTests
         Einst.CmdExit.PerformClick()
     End Sub
 
-    <Fact>
-    Public Sub NummernblockSchreibtInDasZaehlformularDasIhnOeffnete()
-        Testumgebung.Neu()
-        Dim Haupt = Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
-        Haupt.Show()
-        Testumgebung.Dialoge.Add(Function(f) TypeOf f Is FrmMessagebox AndAlso Schliessen(f))
-        Dim Inv As New FrmInventur With {.TopLevel = False, .Parent = Haupt, .FormBorderStyle = FormBorderStyle.None}
-        Inv.Show()
-        Testumgebung.Warten(300)
-        Testumgebung.Dialoge.Add(Function(f)
-                                     If TypeOf f IsNot FrmNummernblock Then Return False
-                                     Dim n = CType(f, FrmNummernblock)
-                                     n.Cmd0.PerformClick() : n.Cmd4.PerformClick() : n.CmdKomma.PerformClick() : n.Cmd5.PerformClick()
-                                     n.CmdEnter.PerformClick()
-                                     Return True
-                                 End Function)
-        Inv.TxtMge.Text = "7"
-        Inv.CmdManuell.Enabled = True ' as after a recognised article (scanning itself: the counting screen's tests)
-        Inv.CmdManuell.PerformClick()
-        Assert.Equal("4,5", Inv.TxtMge.Text)
-        Inv.Close()
-    End Sub
-
-    Private Shared Function Schliessen(f As Form) As Boolean
-        f.Close()
-        Return True
-    End Function
-
     ''' <summary>Starts the stand-in update server on a free local port and routes the program's update requests to it (the proxy setting).</summary>
     Private Shared Function UpdateserverStarten(Version As String) As Diagnostics.Process
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

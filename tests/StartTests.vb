@@ -161,7 +161,7 @@ Public Class StartTests
         Haupt.txtWerZaehlt.Text = "Anna"
         Haupt.TxtWerErfasst.Text = "Bernd"
         Haupt.TxtTabletBez.Text = "Tablet 1"
-        Testumgebung.Dialoge.Add(Function(f) TypeOf f Is FrmMessagebox AndAlso f.DialogResult = DialogResult.None AndAlso Klicken(DirectCast(f, FrmMessagebox).CmdOK))
+        Testumgebung.Dialoge.Add(Function(f) TypeOf f Is FrmMessagebox AndAlso Klicken(DirectCast(f, FrmMessagebox).CmdOK))
         Haupt.cmdInventur.PerformClick()
         Dim Zaehlung As Form = AnzeigeFormular
         Testumgebung.Warten(300)
