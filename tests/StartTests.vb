@@ -98,10 +98,16 @@ Public Class StartTests
         Login.Show()
         Testumgebung.Warten(300)
         Login.TxtBPAnmeldename.Text = "Admin"
-        Login.TxtBPKennwort.Text = "geheim"
         Login.ComboBPMandant.Text = "DEMO"
         Login.CmdFirmenname.PerformClick()
         Assert.Equal("Muster GmbH", Login.TxtBPFirmenname.Text)
+        ' A wrong password leaves the login open with the password field empty.
+        Login.TxtBPKennwort.Text = "falsch"
+        Login.CmdOK.PerformClick()
+        Assert.True(Login.Visible)
+        Assert.Equal("", Login.TxtBPKennwort.Text)
+        Assert.Contains(Testumgebung.Meldungen, Function(m) m.Contains("fehlgeschlagen"))
+        Login.TxtBPKennwort.Text = "geheim"
         Login.CmdOK.PerformClick()
         Testumgebung.Warten(300)
 
