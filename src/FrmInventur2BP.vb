@@ -643,6 +643,11 @@ Public Class FrmInventur2BP
         End If
     End Sub
 
+    Private Sub CmdAbbruch_Click(sender As Object, e As EventArgs) Handles CmdAbbruch.Click
+        ' Each click counts: the wait loop in CmdÜbernahme_Click cancels the worker, four clicks stop the waiting.
+        Abbruch_Angefordert_Counter += 1
+    End Sub
+
     Private Sub CmdGestalten_Click(sender As Object, e As EventArgs) Handles CmdGestalten.Click
         Dim ReportName As String = CommonAppDataFolder & "\Inventurprotokoll.LST"
         ' This table holds the rows currently loaded into the grid, so the check depends on the

@@ -89,6 +89,23 @@ Public Class RueckgabeTests
     End Sub
 
     <Fact>
+    Public Sub AbbruchBeendetDieUebernahme()
+        Neu()
+        For i As Integer = 1 To 200
+            Zaehlung("1000", "1", 1, "Zähler " & i)
+        Next
+        Dim f = Oeffnen()
+        Dim Uhr As New Timer With {.Interval = 20}
+        AddHandler Uhr.Tick, Sub() If f.CmdAbbruch.Visible Then f.CmdAbbruch.PerformClick()
+        Uhr.Start()
+        f.cmdÜbernahme.PerformClick()
+        Uhr.Dispose()
+        Assert.False(f.CmdAbbruch.Visible)
+        Assert.InRange(CDbl(Lagersatz("1000", "1").Fields("InvMge").Value), 1, 199)
+        Schliessen(f)
+    End Sub
+
+    <Fact>
     Public Sub UeberschreibenNimmtAlleZaehlerEinesLagersatzesZeileOhneLagersatzKommtInDieStatistik()
         Dim Ordner = Neu()
         Zaehlung("1001", "2", 5)
