@@ -118,6 +118,18 @@ Public Class EinstellungenTests
         Seite.DGVFelder.Rows(0).Cells(1).Selected = True
         Seite.CmdVorgabe.PerformClick()
         Assert.Equal("ARTIKEL.ArtNr", Seite.txtFeldzuweisung.Text)
+        ' fx opens the line editor; its OK puts the edited text into the assignment.
+        Dim Bearbeitet As Boolean = False
+        Testumgebung.Dialoge.Add(Function(d)
+                                     Dim Zeile = d.Controls.Find("txtAusdruck", False).FirstOrDefault
+                                     If Zeile Is Nothing Or Bearbeitet Then Return False
+                                     Bearbeitet = True
+                                     Zeile.Text &= " + ""!"""
+                                     CType(d.Controls.Find("cmdOK", False)(0), Button).PerformClick()
+                                     Return True
+                                 End Function)
+        Seite.cmdLL_FX.PerformClick()
+        Assert.Equal("ARTIKEL.ArtNr + ""!""", Seite.txtFeldzuweisung.Text)
         Einst.CmdExit.PerformClick()
         Assert.NotEqual("", Wert("LAYOUT_ARTIKEL_UPLOAD"))
         Assert.Equal("True", Wert("ARTIKUEBERNEHMEN"))

@@ -127,10 +127,19 @@ Namespace combit.ListLabel19
             Return 0
         End Function
 
-        ' The real call opens the formula dialog. The stand-in has no dialog:
-        ' it leaves the text as it is and returns 0.
+        ' The real call opens the formula dialog. The stand-in opens a plain line editor:
+        ' OK gives the edited text and 0, Cancel leaves it and gives -1.
         Public Function LlDlgEditLine(parentHandle As IntPtr, ByRef text As String, fieldType As LlFieldType, title As String, flag As Boolean) As Integer
-            Return 0
+            Using Dialog As New System.Windows.Forms.Form With {.Text = title, .Width = 640, .Height = 360, .StartPosition = System.Windows.Forms.FormStartPosition.CenterParent}
+                Dim Zeile As New System.Windows.Forms.TextBox With {.Name = "txtAusdruck", .Multiline = True, .Dock = System.Windows.Forms.DockStyle.Fill, .Text = text}
+                Dim Ok As New System.Windows.Forms.Button With {.Name = "cmdOK", .Text = "OK", .DialogResult = System.Windows.Forms.DialogResult.OK, .Dock = System.Windows.Forms.DockStyle.Bottom}
+                Dim Abbruch As New System.Windows.Forms.Button With {.Text = "Abbrechen", .DialogResult = System.Windows.Forms.DialogResult.Cancel, .Dock = System.Windows.Forms.DockStyle.Bottom}
+                Dialog.Controls.AddRange({Zeile, Ok, Abbruch})
+                Dialog.CancelButton = Abbruch
+                If Dialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return -1
+                text = Zeile.Text
+                Return 0
+            End Using
         End Function
     End Class
 
