@@ -18,6 +18,8 @@ Public Class FrmHauptForm
             ' Window geometry comes back from the values that Beenden writes on a confirmed exit.
             ' Height is set before Top/Left and Width after them, so keep this order if the
             ' restore behaviour must stay the same.
+            ' Mono centres a CenterScreen form after Load, Windows before it: the stored place is kept.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Height = CInt(FBGetProgrammParameter("frmHauptform_height", FBProgramParameterType.INTEGER, "APPPARAMETER", Nothing))
             Me.Top = CInt(FBGetProgrammParameter("frmHauptform_top", FBProgramParameterType.INTEGER, "APPPARAMETER", Nothing))
             Me.Left = CInt(FBGetProgrammParameter("frmHauptform_left", FBProgramParameterType.INTEGER, "APPPARAMETER", Nothing))

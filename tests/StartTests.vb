@@ -147,6 +147,7 @@ Public Class StartTests
         Haupt.TxtWerErfasst.Text = "Bernd"
         Haupt.TxtTabletBez.Text = "Tablet 1"
         Haupt.Size = New Drawing.Size(950, 700)
+        Haupt.Location = New Drawing.Point(30, 40)
         Haupt.CmdExit.PerformClick()
         Assert.Contains("Soll das Programm beendet werden ?", Testumgebung.Meldungen)
         Assert.Equal({"950", "700", "Anna", "Bernd", "Tablet 1"},
@@ -157,6 +158,7 @@ Public Class StartTests
         Formulare.FrmHauptForm = Nothing
         Formulare.FrmHauptForm.Show()
         Assert.Equal(New Drawing.Size(950, 700), Formulare.FrmHauptForm.Size)
+        Assert.Equal(New Drawing.Point(30, 40), Formulare.FrmHauptForm.Location)
         Assert.Equal("Anna", Formulare.FrmHauptForm.txtWerZaehlt.Text)
     End Sub
 
