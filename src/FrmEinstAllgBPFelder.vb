@@ -1,5 +1,3 @@
-Imports FirebirdSql.Data.FirebirdClient
-
 ''' <summary>
 ''' Einstellungsseite für die Liste der büro+ Felder (lokale Tabelle BPFELDER: ID, TABELLE,
 ''' FELDNAME). Änderungen werden beim Schließen der Seite gespeichert.

@@ -1,6 +1,3 @@
-Imports combit.ListLabel19
-Imports FirebirdSql.Data.FirebirdClient
-
 ''' <summary>
 ''' List &amp; Label: die gemeinsame Instanz, die Variablen aus büro+ und die Hilfen für die
 ''' Feldzuweisungen (Ausdrücke, die bestimmen, was in die lokalen Tabellen geschrieben wird).

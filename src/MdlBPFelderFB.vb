@@ -1,5 +1,3 @@
-Imports FirebirdSql.Data.FirebirdClient
-
 ''' <summary>
 ''' Die büro+ Schicht: Anmeldung, Datensätze (AutoDataSet) der büro+ Tabellen, Bilder,
 ''' Mengenfaktoren und die lokale Liste der benötigten büro+ Felder (Tabelle BPFELDER).

@@ -1,5 +1,3 @@
-Imports FirebirdSql.Data.FirebirdClient
-
 ''' <summary>
 ''' The Firebird layer of Module IxvoTec (the files call it also as IxvoTec.FBSetProgrammParameter):
 ''' the main database (settings, counts, field assignments) and the helpers that every form

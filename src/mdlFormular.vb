@@ -1,6 +1,3 @@
-Imports System.Text.RegularExpressions
-Imports PureComponents.EntrySet.Lists
-
 ''' <summary>
 ''' Hilfen für die Einstellungsformulare: Spaltenlayout der LightGrids, Formularfelder laden und
 ''' speichern, und die gemeinsamen Abläufe der Feldzuweisungs-Formulare (Artikel/Lager Upload).

@@ -1,7 +1,3 @@
-Imports System.Windows.Forms
-Imports FirebirdSql.Data.FirebirdClient
-Imports IxvoTec
-
 ''' <summary>Loading the büro+ articles (FrmFillArticles) and the two table views, as the main window opens them.</summary>
 Public Class ArtikelTests
 

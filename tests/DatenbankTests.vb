@@ -1,6 +1,3 @@
-Imports FirebirdSql.Data.FirebirdClient
-Imports IxvoTec
-
 ''' <summary>The Firebird layer as FrmLogin_Load joins it: a first start creates the database; settings come back.</summary>
 Public Class DatenbankTests
     <Fact>

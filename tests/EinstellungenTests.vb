@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports IxvoTec
-
 ''' <summary>The settings window as the main window opens it, and each of its pages.</summary>
 Public Class EinstellungenTests
 

@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports IxvoTec
-
 ''' <summary>The missing forms, each from its caller: magnifier, number pad, update check, change log, SQL page.</summary>
 Public Class FormulareTests
 

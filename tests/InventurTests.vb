@@ -1,8 +1,3 @@
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports FirebirdSql.Data.FirebirdClient
-Imports IxvoTec
-
 ''' <summary>The counting screen as the main window opens it: names, stores, scans, quantities, counts.</summary>
 Public Class InventurTests
     ''' <summary>The red FrmMessagebox dialogs shown (title | text), each closed at once.</summary>

@@ -1,5 +1,3 @@
-Imports IxvoTec
-
 ''' <summary>The List & Label layer over the büro+ stand-in, as the article load joins them.</summary>
 Public Class ListLabelTests
     <Fact>

@@ -1,7 +1,3 @@
-Imports System.Windows.Forms
-Imports FirebirdSql.Data.FirebirdClient
-Imports IxvoTec
-
 ''' <summary>Handing the counts back to büro+ (FrmInventur2BP), opened as the main window opens it after a büro+ login.</summary>
 Public Class RueckgabeTests
     Private ReadOnly Zeit As Date = Now.AddMinutes(-30)

@@ -1,8 +1,3 @@
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports FirebirdSql.Data.FirebirdClient
-Imports IxvoTec
-
 ''' <summary>The start as the program joins it: splash, login (with and without büro+), main window,
 ''' its menu and Beenden; the forms are the default instances the code uses.</summary>
 Public Class StartTests

@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports IxvoTec
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>What every test needs: a fresh data folder with its log and the main database, opened the way

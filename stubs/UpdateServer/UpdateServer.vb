@@ -5,8 +5,6 @@
 ' Host: env UPDATESERVER_HOST, else localhost ("+" accepts every host name, e.g. the update
 ' host mapped to 127.0.0.1 in /etc/hosts; HttpListener matches the request's Host header).
 ' Version: env UPDATESERVER_VERSION, else version.txt. Change log: changelog.txt.
-Imports System.Net
-Imports System.Text
 
 Module UpdateServerProgramm
 
