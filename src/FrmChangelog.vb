@@ -10,7 +10,7 @@ Public Class FrmChangelog
     Private Sub FrmChangelog_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Cursor = Cursors.WaitCursor
         Try
-            TxtChangelog.Text = Update_TextLaden(ChangelogURL).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+            TxtChangelog.Text = Update_TextLaden(ChangelogURL)
         Catch ex As Exception
             TxtChangelog.Text = "Die Neuerungen konnten nicht geladen werden." & vbCrLf & vbCrLf & ChangelogURL & vbCrLf & ex.Message
             If Not Protokoll Is Nothing Then Protokoll.WriteErrorEntry("FrmChangelog: " & ex.Message)

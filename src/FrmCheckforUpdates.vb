@@ -66,7 +66,7 @@ Public Class FrmCheckforUpdates
             TxtChangelog.Text = ""
         Else
             Try
-                TxtChangelog.Text = Update_TextLaden(Updatecheck.ChangeURLPath).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+                TxtChangelog.Text = Update_TextLaden(Updatecheck.ChangeURLPath)
             Catch ex As Exception
                 TxtChangelog.Text = "Die Neuerungen konnten nicht geladen werden." & vbCrLf & ex.Message
             End Try

@@ -29,11 +29,11 @@ Public Module mdlUpdatecheck
         End Function
     End Class
 
-    ''' <summary>Lädt den Text an der Adresse; wirft bei einem Fehler.</summary>
+    ''' <summary>Lädt den Text an der Adresse, Zeilenenden als CR LF; wirft bei einem Fehler.</summary>
     Public Function Update_TextLaden(ByVal url As String) As String
         Using wc As New UpdateWebClient
             wc.Encoding = System.Text.Encoding.UTF8
-            Return wc.DownloadString(url)
+            Return wc.DownloadString(url).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         End Using
     End Function
 

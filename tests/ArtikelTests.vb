@@ -13,10 +13,7 @@ Public Class ArtikelTests
     Private Function LadeformularOeffnen(Optional Aendern As Func(Of String, String) = Nothing) As FrmFillArticles
         Dim Daten As String = IO.Path.Combine(Testumgebung.Neu(), "buero.xml")
         If Aendern IsNot Nothing Then IO.File.WriteAllText(Daten, Aendern(IO.File.ReadAllText(Daten)))
-        FBArtikelLagerDBSchliessen()
         Testumgebung.BueroAnmelden()
-        BPFelder_TabelleAnlegen()
-        BPAnmeldung = True
         CSILizenz.IST_DEMOVERSION = False
         Formulare.FrmHauptForm.Show()
         Testumgebung.Warten(200)
@@ -113,8 +110,6 @@ Public Class ArtikelTests
     ''' <summary>A fresh data folder, without a büro+ login; the article/stock database gets the given rows.</summary>
     Private Sub TabellenVorbereiten(Sql As String)
         Testumgebung.Neu()
-        FBArtikelLagerDBSchliessen()
-        BPAnmeldung = False
         FBArtikelLagerDBOeffnen()
         FBExecuteSQLNonQuery(Sql, FB_CON_ArtikelLager, "")
         FBArtikelLagerDBSchliessen()

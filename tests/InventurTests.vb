@@ -5,11 +5,8 @@ Public Class InventurTests
 
     ''' <summary>A fresh data folder, scanning allowed (licence state set here), the main window shown.</summary>
     Private Function Hauptfenster() As FrmHauptForm
-        If AnzeigeFormular IsNot Nothing Then AnzeigeFormular.Close()
         Testumgebung.Neu()
-        FBArtikelLagerDBSchliessen()
         CSILizenz.IST_DEMOVERSION = False
-        BPAnmeldung = False
         Testumgebung.Dialoge.Add(Function(f)
                                      If Not TypeOf f Is FrmMessagebox Then Return False
                                      Hinweise.Add(f.Text & "|" & CType(f, FrmMessagebox).LblMessage.Text & "|" & f.BackColor.Name)

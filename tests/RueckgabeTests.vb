@@ -26,11 +26,9 @@ Public Class RueckgabeTests
         Return Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
     End Function
 
-    ''' <summary>Sets the licence state (behind the check) and the büro+ login's field list, and opens the form through the main window's button.</summary>
+    ''' <summary>Sets the licence state (behind the check) and opens the form through the main window's button.</summary>
     Private Function Oeffnen(Optional Demo As Boolean = False) As FrmInventur2BP
         CSILizenz.IST_DEMOVERSION = Demo
-        BPAnmeldung = True
-        BPFelder_TabelleAnlegen()
         LL19.LL_Initialisieren()
         If AnzeigeFormular IsNot Nothing Then AnzeigeFormular.Close()
         Hauptform.Show()

@@ -13,7 +13,6 @@ Public Class StartTests
         ProgrammStartParameter = ""
         Formulare.FrmHauptForm = Nothing
         Formulare.FrmLogin = Nothing
-        AnzeigeFormular = Nothing
         Testumgebung.Neu()
     End Sub
 

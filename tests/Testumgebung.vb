@@ -28,8 +28,7 @@ Friend Module Testumgebung
         BPAPP_ComObject_loeschen(False)
         BPAnmeldung = False
         If FBConnection IsNot Nothing Then FBConnection.Close()
-        If FB_CON_ArtikelLager IsNot Nothing Then FB_CON_ArtikelLager.Close()
-        FB_CON_ArtikelLager = Nothing
+        FBArtikelLagerDBSchliessen()
         FBHashProgrammParameter.Clear()
         Meldungen.Clear()
         Dialoge.Clear()
