@@ -442,8 +442,8 @@ Public Class FrmInventur
     End Sub
 
     ''' <summary>
-    ''' Writes the held article as one CSIINVENTUR row. The quantity is multiplied by the article's
-    ''' Mengenfaktor, and a factor of 0 counts as 1. Example: "2,5" with factor 12 gives 30.
+    ''' Writes the held article as one CSIINVENTUR row. The quantity is multiplied by the Mengenfaktor
+    ''' of the scanned CSIARTIKEL row, and a factor of 0 counts as 1. Example: "2,5" with factor 12 gives 30.
     ''' </summary>
     Public Sub InvDatensatzhinzu()
 
@@ -453,8 +453,11 @@ Public Class FrmInventur
         Dim Menge As Double = 0
         'Nur der letzte Artikel wird im Speicher gehalten, da er noch nicht in der Datenbank gespeichert ist
 
-        sqlstring = "Select Mengenfaktor from CSIArtikel where csiartikel.artnr='" & InventurBPArtNr.Trim.Replace("'", "''") & "';"
-        Mengenfaktor = FBGetOneDoubleValue(sqlstring, , FB_CON_ArtikelLager)
+        ' Packaging units share the master's ARTNR: the row with the scanned barcode wins, else the master.
+        sqlcom = New FbCommand("Select first 1 Mengenfaktor from CSIArtikel where artnr = @ARTNR order by iif(barcd = @BARCD, 0, 1), ID;", FB_CON_ArtikelLager)
+        sqlcom.Parameters.AddWithValue("@ARTNR", InventurBPArtNr.Trim)
+        sqlcom.Parameters.AddWithValue("@BARCD", Microsoft.VisualBasic.Left(InventurBarCd.ToUpper, 50))
+        Mengenfaktor = DoubleNOTDBNull(sqlcom.ExecuteScalar, 0)
 
         If Mengenfaktor = 0 Then
 

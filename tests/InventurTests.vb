@@ -27,7 +27,7 @@ Public Class InventurTests
                 cmd.Parameters.AddWithValue("@" & "AKBPEFI"(i), z(i))
             Next
             cmd.ExecuteNonQuery()
-            For Each Lager As String In CStr(z(7)).Split(","c)
+            For Each Lager As String In CStr(z(7)).Split({","c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim l As New FbCommand("INSERT INTO CSILAGER (ARTNR, LAGNR, BEZ, MGE) VALUES (@A, @L, @B, @M)", FB_CON_ArtikelLager)
                 l.Parameters.AddWithValue("@A", z(0))
                 l.Parameters.AddWithValue("@L", Lager)
@@ -227,6 +227,21 @@ Public Class InventurTests
         Assert.Equal("2,5", f.TxtMge.Text)
         Schliessen(f)
         Assert.Equal(30.0, Zaehlungen.Rows(0)("MGE"))
+    End Sub
+
+    <Fact>
+    Public Sub VerpackungseinheitZaehltMitIhremMengenfaktor()
+        Dim h = Hauptfenster()
+        ' A Karton as the loader writes it: the master's ARTNR, its own barcode and factor, no stock row.
+        Artikel(New Object() {"1000", "Schraube", "4001", 2.5, "Stk", 1.0, "", "1"},
+                New Object() {"1000", "Schraube", "4009", 2.5, "Karton", 100.0, "", ""})
+        Dim f = Oeffnen(h)
+        Scannen(f, "4009")
+        f.CmdMgePlus.PerformClick()
+        Scannen(f, "4001")
+        f.CmdMgePlus.PerformClick()
+        Schliessen(f)
+        Assert.Equal({200.0, 2.0}, Zaehlungen.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("MGE"))).ToArray)
     End Sub
 
     <Fact>
