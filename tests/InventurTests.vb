@@ -119,10 +119,7 @@ Public Class InventurTests
     Public Sub ScanZeigtArtikelMengeUndZaehlungLandetNeuesteZuerst()
         Dim h = Hauptfenster()
         Dim Bild = DreiArtikel()
-        Dim Wav As String = IO.Path.Combine(IxvoTec.CommonAppDataFolder, "ok.wav")
-        IO.File.WriteAllBytes(Wav, Convert.FromBase64String("UklGRiwAAABXQVZFZm10IBAAAAABAAEAQB8AAEAfAAABAAgAZGF0YQgAAACAgICAgICAgA=="))
-        Einstellung("KLANG_OK", Wav)
-        Einstellung("KLANG_FEHLER", IO.Path.Combine(IxvoTec.CommonAppDataFolder, "fehlt.wav"))
+        Einstellung("KLANG_OK", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Audio\Windows-Ping.wav"))
         Dim f = Oeffnen(h)
         Assert.Equal({"AUTOMATISCH ERKENNEN", "1 - Lager 1", "2 - Lager 2"}, f.LBoxLager.Items.Cast(Of String).ToArray)
         Assert.Equal("AUTOMATIK", f.LblAutomatiklager.Text)
@@ -157,7 +154,18 @@ Public Class InventurTests
         Assert.Equal({"1000", "(1000) Schraube", "1", "36", "Tablet 1", "Erfasser", "Zähler"}, Enumerable.Range(0, 7).Select(Function(i) Convert.ToString(t.Rows(0)(i))).ToArray)
         Assert.Equal(12.0, t.Rows(2)("MGE"))
         Assert.True(CDate(t.Rows(2)("CHANGETIME")) > Now.AddMinutes(-5))
+        ' The OK sound is the bundled file beside the program.
+        Assert.DoesNotContain("Klangdatei für 'OK'", IO.File.ReadAllText(IO.Path.Combine(IxvoTec.CommonAppDataFolder, "Protokoll", "test.txt")))
     End Sub
+
+    ''' <summary>Klangprobe.Main in a process of its own: Enter on a red box with a missing KLANG_FEHLER.</summary>
+    <Fact>
+    Public Sub EnterImRotenHinweisMitFehlendemFehlerklangBeendetDasProgrammNicht()
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IxvoTec.Tests.exe") & """") With {.UseShellExecute = False})
+        Assert.True(p.WaitForExit(60000))
+        Assert.Equal(0, p.ExitCode)
+    End Sub
+
     <Fact>
     Public Sub UnbekannterCodeRotArtNrNachEinstellungUndGS1()
         Dim h = Hauptfenster()
