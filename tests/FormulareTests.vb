@@ -1,13 +1,18 @@
 ''' <summary>The missing forms, each from its caller: magnifier, number pad, update check, change log, SQL page.</summary>
 Public Class FormulareTests
 
-    ''' <summary>The settings window as the main window's menu opens it.</summary>
-    Friend Shared Function EinstellungenOeffnen() As FrmEinstAllgemein
+    ''' <summary>The main window after the sign-in to büro+, its menu enabled.</summary>
+    Private Shared Function HauptfensterOeffnen() As FrmHauptForm
         Testumgebung.Neu()
         Testumgebung.BueroAnmelden()
         Dim Haupt = Global.IxvoTec.My.MyProject.Forms.FrmHauptForm
         Haupt.Show()
-        Haupt.ToolStripMenuItemKonfigurationEinstellungen.PerformClick()
+        Return Haupt
+    End Function
+
+    ''' <summary>The settings window as the main window's menu opens it.</summary>
+    Friend Shared Function EinstellungenOeffnen() As FrmEinstAllgemein
+        HauptfensterOeffnen().ToolStripMenuItemKonfigurationEinstellungen.PerformClick()
         Testumgebung.Warten(300)
         Return CType(AnzeigeFormular, FrmEinstAllgemein)
     End Function
@@ -39,19 +44,21 @@ Public Class FormulareTests
         Einst.CmdExit.PerformClick()
     End Sub
 
-    ''' <summary>Starts the stand-in update server on a free local port and routes the program's update requests to it (the proxy setting).</summary>
-    Private Shared Function UpdateserverStarten(Version As String) As Diagnostics.Process
+    ''' <summary>Starts the stand-in update server on a free local port and routes the program's update requests to it (the proxy setting);
+    ''' with Https on port 443 for the help menu's https addresses, reached directly (www.updates.example on 127.0.0.1, as .ci/run sets up).</summary>
+    Private Shared Function UpdateserverStarten(Version As String, Optional Https As Boolean = False) As Diagnostics.Process
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()
-        Dim Port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        Dim Port As Integer = If(Https, 443, CType(l.LocalEndpoint, Net.IPEndPoint).Port)
         l.Stop()
         Dim psi As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ " & Port) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         psi.EnvironmentVariables("UPDATESERVER_HOST") = "+"
         psi.EnvironmentVariables("UPDATESERVER_VERSION") = Version
+        If Https Then psi.EnvironmentVariables("UPDATESERVER_HTTPS") = "1"
         Dim p = Diagnostics.Process.Start(psi)
         Assert.StartsWith("Ersatz-Updateserver", p.StandardOutput.ReadLine())
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("localhost", Port)
+        Net.WebRequest.DefaultWebProxy = If(Https, New Net.WebProxy, New Net.WebProxy("localhost", Port))
         Return p
     End Function
 
@@ -91,6 +98,51 @@ Public Class FormulareTests
             Server.Kill()
             Net.WebRequest.DefaultWebProxy = Vorher
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub MenueAufNeueVersionPruefenZeigtNeuereMitNeuerungenUndKeineBeiGleicher()
+        Dim Haupt = HauptfensterOeffnen()
+        Dim Gesehen As New List(Of String)
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmCheckforUpdates Then Return False
+                                     Dim u = CType(f, FrmCheckforUpdates)
+                                     Gesehen.Add(u.LblErgebnis.Text & vbLf & u.TxtChangelog.Text)
+                                     u.CmdOK.PerformClick()
+                                     Return True
+                                 End Function)
+        For Each Version In {"2007", "2006"}
+            Dim Server = UpdateserverStarten(Version, True)
+            Try
+                Haupt.ToolStripMenuItemAufNeueVersionPrüfen.PerformClick()
+            Finally
+                Server.Kill()
+                Server.WaitForExit()
+            End Try
+        Next
+        Assert.Contains("neue Version ist verfügbar: 2007", Gesehen(0))
+        Assert.Contains("Beispieleintrag des Ersatz-Updateservers", Gesehen(0))
+        Assert.StartsWith("Sie verwenden die aktuelle Version (2006)", Gesehen(1))
+    End Sub
+
+    <Fact>
+    Public Sub MenueNeuerungenZeigtDenTextDesUpdateservers()
+        Dim Haupt = HauptfensterOeffnen()
+        Dim Text As String = Nothing
+        Testumgebung.Dialoge.Add(Function(f)
+                                     If TypeOf f IsNot FrmChangelog Then Return False
+                                     Text = CType(f, FrmChangelog).TxtChangelog.Text
+                                     f.Close()
+                                     Return True
+                                 End Function)
+        Dim Server = UpdateserverStarten("2007", True)
+        Try
+            Haupt.ToolStripMenuItemChangeLogNeuerungenAnsehen.PerformClick()
+        Finally
+            Server.Kill()
+            Server.WaitForExit()
+        End Try
+        Assert.Contains("Beispieleintrag des Ersatz-Updateservers", Text)
     End Sub
 
     <Fact>

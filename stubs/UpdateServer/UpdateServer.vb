@@ -5,6 +5,8 @@
 ' Host: env UPDATESERVER_HOST, else localhost ("+" accepts every host name, e.g. the update
 ' host mapped to 127.0.0.1 in /etc/hosts; HttpListener matches the request's Host header).
 ' Version: env UPDATESERVER_VERSION, else version.txt. Change log: changelog.txt.
+' https: env UPDATESERVER_HTTPS=1 listens on an https prefix instead (the help menu's addresses,
+' port 443); Mono's HttpListener then needs a certificate and key for that port (httpcfg, see README).
 
 Module UpdateServerProgramm
 
@@ -21,15 +23,16 @@ Module UpdateServerProgramm
         Dim Host As String = Environment.GetEnvironmentVariable("UPDATESERVER_HOST")
         If String.IsNullOrEmpty(Host) Then Host = "localhost"
 
+        Dim Adresse As String = If(Environment.GetEnvironmentVariable("UPDATESERVER_HTTPS") = "1", "https://", "http://") & Host & ":" & Port.ToString & "/"
         Dim Listener As New HttpListener
-        Listener.Prefixes.Add("http://" & Host & ":" & Port.ToString & "/")
+        Listener.Prefixes.Add(Adresse)
         Try
             Listener.Start()
         Catch ex As Exception
             Console.Error.WriteLine("Der Updateserver konnte nicht gestartet werden: " & ex.Message)
             Return 1
         End Try
-        Console.WriteLine("Ersatz-Updateserver auf http://" & Host & ":" & Port.ToString & "/")
+        Console.WriteLine("Ersatz-Updateserver auf " & Adresse)
 
         While Listener.IsListening
             Dim ctx As HttpListenerContext
