@@ -50,6 +50,10 @@ Public Class DatenbankTests
         End Try
         Assert.True(FBConnectToDatabase(FBcsb.ToString), IxvoTec.Meldung)
         Assert.Equal(11, FBGetRecordcount("FELDZUWEISUNGEN", "", Nothing))
+        ' Charset NONE: umlauts come back through Mono's text encoding (UTF-8 from the de_DE.UTF-8 locale).
+        FBSetProgrammParameter("WERZAEHLT", FBProgramParameterType.STRING, "Server-Zähler", "APPPARAMETER")
+        FBHashProgrammParameter.Clear()
+        Assert.Equal("Server-Zähler", FBGetProgrammParameter("WERZAEHLT", FBProgramParameterType.STRING, "APPPARAMETER"))
         Assert.True(FBArtikelLagerDBOeffnen())
         Assert.Equal("CSIARTIKELLAGER", FBcsb_ArtikelLager.Database)
         Assert.True(FBExistsTable("CSILAGER", FB_CON_ArtikelLager))
