@@ -105,6 +105,12 @@ Public Class FrmEinstAllgBPFelder
         Return o.ToString.Trim
     End Function
 
+    ' Monos Grid bricht nach der Eingabe in der neuen Zeile deren noch offene Datenzeile ab und stürzt dabei ab;
+    ' daher wird jede Eingabe gleich in die Tabelle übernommen.
+    Private Sub DGVBPFelder_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGVBPFelder.CellEndEdit
+        Me.BindingContext(DGVBPFelder.DataSource).EndCurrentEdit()
+    End Sub
+
     Private Sub FrmEinstAllgBPFelder_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         If Gespeichert Then Exit Sub
         Gespeichert = True

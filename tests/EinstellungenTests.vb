@@ -82,6 +82,24 @@ Public Class EinstellungenTests
     End Sub
 
     <Fact>
+    Public Sub BueroPlusFelderNeueZeileWirdEingetipptUndGespeichert()
+        Dim Einst = FormulareTests.EinstellungenOeffnen()
+        Einst.CmdDatenbankzugriff_BPFelder.PerformClick()
+        Dim g = CType(Einstform, FrmEinstAllgBPFelder).DGVBPFelder
+        g.Focus()
+        g.CurrentCell = g.Rows(g.NewRowIndex).Cells("TABELLE")
+        For Each Eingabe In {"Lager", "Charge"}
+            g.BeginEdit(True)
+            g.EditingControl.Text = Eingabe
+            Dim Tab = Message.Create(g.EditingControl.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)
+            g.EditingControl.PreProcessMessage(Tab)
+        Next
+        Einst.CmdExit.PerformClick()
+        FBFillDataset("PRUEFUNG", 110, "", "SELECT TABELLE, FELDNAME FROM BPFELDER", "", Nothing, Nothing)
+        Assert.Single(FBDataset.Tables("PRUEFUNG").Select("TABELLE = 'Lager' AND FELDNAME = 'Charge'"))
+    End Sub
+
+    <Fact>
     Public Sub ArtikelUploadZeigtBewertetSpeichertUndPrueftFeldzuweisungen()
         Dim Einst = FormulareTests.EinstellungenOeffnen()
         Einst.CmdSync_Artikel_Upload.PerformClick()
