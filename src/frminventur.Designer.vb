@@ -198,6 +198,7 @@ Partial Class FrmInventur
         Me.PicBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PicBox.TabIndex = 9
         Me.PicBox.TabStop = False
+        Me.PicBox.WaitOnLoad = True
         '
         'lblBPdiesesLagerMgeLabel
         '
