@@ -906,12 +906,13 @@ Weiter:
 
             End Try
 
-            ' BILD1 holds a file path. A missing file shows the default picture.
+            ' BILD1 holds a file path. A missing file shows the default picture. The picture is read at once
+            ' (WaitOnLoad) from its file address, through .NET's own file calls.
             If Not ArtBild = "" Then
 
                 If IO.File.Exists(ArtBild) Then
 
-                    PicBox.ImageLocation = StringNOTDBNull(FBDataset.Tables("CSIARTIKEL").Rows(0).Item("BILD1"), "")
+                    PicBox.ImageLocation = New Uri(ArtBild).AbsoluteUri
 
                 Else
 

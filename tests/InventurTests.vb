@@ -82,17 +82,17 @@ Public Class InventurTests
         Return t
     End Function
 
-    ''' <summary>1000 in store 1 (factor 12, picture), 2000 in stores 1 and 2, 3000 (GS1 code) in store 2.</summary>
-    Private Function DreiArtikel() As String
-        Dim Bild As String = IO.Path.Combine(IxvoTec.CommonAppDataFolder, "schraube.png")
-        Using b As New Drawing.Bitmap(4, 4)
-            b.Save(Bild, Drawing.Imaging.ImageFormat.Png)
+    ''' <summary>1000 in store 1 (factor 12, picture where the loader puts it), 2000 in stores 1 and 2, 3000 (GS1 code) in store 2.</summary>
+    Private Sub DreiArtikel()
+        Dim Bild As String = IxvoTec.CommonAppDataFolder & "\BILDER\1000.png"
+        IO.Directory.CreateDirectory(IxvoTec.CommonAppDataFolder & "\BILDER")
+        Using b As New Drawing.Bitmap(4, 4), Datei = IO.File.Create(Bild)
+            b.Save(Datei, Drawing.Imaging.ImageFormat.Png)
         End Using
         Artikel(New Object() {"1000", "Schraube", "4001", 2.5, "Stk", 12.0, Bild, "1"},
                 New Object() {"2000", "Mutter", "4002", 1.0, "Stk", 0.0, "", "1,2"},
                 New Object() {"3000", "Scheibe", "38720602306678", 0.5, "Pck", 1.0, "", "2"})
-        Return Bild
-    End Function
+    End Sub
 
     Private Function Zelle(f As FrmInventur, Zeile As Integer, Spalte As Integer) As String
         Return f.DGV_CSIINVENTUR.Rows(Zeile).Cells(Spalte).Text
@@ -118,7 +118,7 @@ Public Class InventurTests
     <Fact>
     Public Sub ScanZeigtArtikelMengeUndZaehlungLandetNeuesteZuerst()
         Dim h = Hauptfenster()
-        Dim Bild = DreiArtikel()
+        DreiArtikel()
         Einstellung("KLANG_OK", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Audio\Windows-Ping.wav"))
         Dim f = Oeffnen(h)
         Assert.Equal({"AUTOMATISCH ERKENNEN", "1 - Lager 1", "2 - Lager 2"}, f.LBoxLager.Items.Cast(Of String).ToArray)
@@ -127,7 +127,7 @@ Public Class InventurTests
         Scannen(f, "4001")
         Assert.Equal("(1000) Schraube", f.LblErkannterArtikel.Text)
         Assert.Equal(Format(2.5, "0.00") & " / Stk", f.LblPreis_und_Einheit.Text)
-        Assert.Equal(Bild, f.PicBox.ImageLocation)
+        Assert.Equal(New Drawing.Size(4, 4), f.PicBox.Image.Size)
         Assert.Equal("1", f.txtLagNr.Text)
         Assert.Equal("1", f.TxtMge.Text)
         f.CmdMgePlus.PerformClick()
