@@ -56,7 +56,7 @@ Partial Class FrmEinstAllgBPFelder
         '
         'DGVBPFelder
         '
-        Me.DGVBPFelder.AllowUserToAddRows = True
+        Me.DGVBPFelder.AllowUserToAddRows = False
         Me.DGVBPFelder.AllowUserToDeleteRows = True
         Me.DGVBPFelder.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DGVBPFelder.Location = New System.Drawing.Point(12, 84)

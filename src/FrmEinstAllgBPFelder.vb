@@ -41,6 +41,8 @@ Public Class FrmEinstAllgBPFelder
         t.Columns("ID").AutoIncrementSeed = maxId + 1
         t.Columns("ID").AutoIncrementStep = 1
         t.AcceptChanges()
+        ' Neue Einträge kommen in die leere letzte Zeile (siehe DGVBPFelder_CellEndEdit).
+        t.Rows.Add()
 
         DGVBPFelder.DataSource = t
         DGVBPFelder.Columns("ID").ReadOnly = True
@@ -105,10 +107,13 @@ Public Class FrmEinstAllgBPFelder
         Return o.ToString.Trim
     End Function
 
-    ' Monos Grid bricht nach der Eingabe in der neuen Zeile deren noch offene Datenzeile ab und stürzt dabei ab;
-    ' daher wird jede Eingabe gleich in die Tabelle übernommen.
+    ' Das Grid hat keine eigene neue Zeile: Monos Grid bricht deren noch offene Datenzeile beim Verlassen mitten im
+    ' Zellwechsel ab, verliert dabei den Abgleich seiner Zeilen mit der Tabelle und stürzt ab. Stattdessen steht am Ende
+    ' eine echte leere Zeile (leere Zeilen werden nicht gespeichert); sobald in ihr etwas steht, kommt die nächste hinzu.
     Private Sub DGVBPFelder_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGVBPFelder.CellEndEdit
-        Me.BindingContext(DGVBPFelder.DataSource).EndCurrentEdit()
+        If e.RowIndex = DGVBPFelder.RowCount - 1 AndAlso Wert(DGVBPFelder.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) <> "" Then
+            CType(DGVBPFelder.DataSource, DataTable).Rows.Add()
+        End If
     End Sub
 
     Private Sub FrmEinstAllgBPFelder_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing

@@ -87,7 +87,11 @@ Public Class EinstellungenTests
         Einst.CmdDatenbankzugriff_BPFelder.PerformClick()
         Dim g = CType(Einstform, FrmEinstAllgBPFelder).DGVBPFelder
         g.Focus()
-        g.CurrentCell = g.Rows(g.NewRowIndex).Cells("TABELLE")
+        ' The new row entered and left by Tab with nothing typed, then typed in.
+        g.CurrentCell = g.Rows(g.RowCount - 1).Cells("TABELLE")
+        g.PreProcessMessage(Message.Create(g.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero))
+        Assert.Equal("FELDNAME", g.CurrentCell.OwningColumn.Name)
+        g.CurrentCell = g.Rows(g.RowCount - 1).Cells("TABELLE")
         For Each Eingabe In {"Lager", "Charge"}
             g.BeginEdit(True)
             g.EditingControl.Text = Eingabe
