@@ -67,7 +67,10 @@ Public Class FrmArtikeltabelle
       If Val(Me.TxtSQL_Limiter.Text) = 0 And Val(Me.txtSQL_SkipLimiter.Text) = 0 Then
          Me.txtSQLQuery.Text = "Select * from CSIARTIKEL;"
       Else
-         If Val(Me.txtSQL_SkipLimiter.Text) = 0 Then
+         If Val(Me.TxtSQL_Limiter.Text) = 0 Then
+            ' No limit, only the start: all rows after it.
+            Me.txtSQLQuery.Text = "Select SKIP " & Me.txtSQL_SkipLimiter.Text & " * from CSIARTIKEL;"
+         ElseIf Val(Me.txtSQL_SkipLimiter.Text) = 0 Then
             Me.txtSQLQuery.Text = "Select first " & Me.TxtSQL_Limiter.Text & " * from CSIARTIKEL;"
          Else
             Me.txtSQLQuery.Text = "Select first " & Me.TxtSQL_Limiter.Text & " SKIP " & Me.txtSQL_SkipLimiter.Text & " * from CSIARTIKEL;"

@@ -34,6 +34,12 @@ Public Class FrmFillArticles
     End Sub
 
     Private Sub FrmFillArticles_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' While the worker still writes into the local database, the form stays open: Abbruch
+        ' ends the load.
+        If BGWArtikelladen.IsBusy Then
+            e.Cancel = True
+            Exit Sub
+        End If
         ' The local database is closed and the main form's buttons and menu are restored,
         ' whichever way the form is closed.
         FBArtikelLagerDBSchliessen()
@@ -185,7 +191,9 @@ Public Class FrmFillArticles
             LblFortschritt.Visible = False
         End If
 
-        GetBPArtikelAnzahl()
+        ' After the fourth Abbruch click the worker may still be inside an article; the counts are
+        ' not read then, since that moves the cursor of the table it walks.
+        If Not BGWArtikelladen.IsBusy Then GetBPArtikelAnzahl()
 
 
         Abbruch_Angefordert_Counter = 0
@@ -785,6 +793,7 @@ Springstelle_Naechster_Artikel:
 
             ''Abbruch Check
             If BGW.CancellationPending Or Abbruch_Angefordert_Counter > 0 Then
+                BPArtikel.CachedOptimumReadOff()
                 e.Cancel = True
                 Exit Sub
             End If
@@ -900,6 +909,7 @@ Springstelle_Naechstes_Gebinde:
 
             ''Abbruch Check
             If BGW.CancellationPending Or Abbruch_Angefordert_Counter > 0 Then
+                BPArtikelGebinde.CachedOptimumReadOff()
                 e.Cancel = True
                 Exit Sub
             End If

@@ -48,9 +48,9 @@ Public Class FrmHauptForm
                 ' dialog in visible mode.
                 Updatecheck.CheckforFull = True
                 Updatecheck.URL_PHP_BETA = ""
-                Updatecheck.URL_PHP_FULL = "http://www.updates.example/Dateien/V5/IxvoTec/IxvoTecVersion.php"
+                Updatecheck.URL_PHP_FULL = "https://www.updates.example/Dateien/V5/IxvoTec/IxvoTecVersion.php"
                 Updatecheck.CurrentFullVersion = 2006
-                Updatecheck.ChangeURLPath = "http://www.updates.example/Dateien/V5/IxvoTec/IxvoTecChange.txt"
+                Updatecheck.ChangeURLPath = "https://www.updates.example/Dateien/V5/IxvoTec/IxvoTecChange.txt"
 
                 Updatecheck.CheckforBeta = False
                 Updatecheck.Silent = True
@@ -118,7 +118,8 @@ Public Class FrmHauptForm
     End Sub
 
     ''' <summary>
-    ''' Fits the embedded child form (AnzeigeFormular) to the window, starting below the menu bar.
+    ''' Fits the embedded child form (AnzeigeFormular) to the window, between the menu bar and the
+    ''' status bar.
     ''' Errors are swallowed, so a closed or disposed child form does no harm here.
     ''' </summary>
     Sub ResizeFormular()
@@ -127,7 +128,7 @@ Public Class FrmHauptForm
 
                 AnzeigeFormular.Left = 0
                 AnzeigeFormular.Top = Me.Menueleiste.Height
-                AnzeigeFormular.Height = Me.Height + Menueleiste.Height
+                AnzeigeFormular.Height = Me.ClientSize.Height - Menueleiste.Height - StatusStrip.Height
                 AnzeigeFormular.Width = Me.Width
                 AnzeigeFormular.Refresh()
             End If

@@ -216,7 +216,7 @@ Public Class FrmInventur2BP
         wo = wo & " FROM "
         wo = wo & " CSIINVENTUR"
         ' This string comparison uses the same "yyyy.MM.dd HH:mm:ss" format as the transfer query.
-        wo = wo & " where CSIINVENTUR.CHANGETIME >'" & hiUhrzeit & "'"
+        wo = wo & " where CSIINVENTUR.CHANGETIME >='" & hiUhrzeit & "'"
         wo = wo & " GROUP BY"
         wo = wo & " CSIINVENTUR.ARTNR,"
         wo = wo & " CSIINVENTUR.LAGNR,"

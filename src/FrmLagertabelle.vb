@@ -73,6 +73,9 @@ Public Class FrmLagertabelle
         ' rows 2001 to 3000.
         If Val(TxtSQL_Limiter.Text) = 0 And Val(TxtSQL_SkipLimiter.Text) = 0 Then
             TxtSQLQuery.Text = "Select * from CSILAGER;"
+        ElseIf Val(TxtSQL_Limiter.Text) = 0 Then
+            ' No limit, only the start: all rows after it.
+            TxtSQLQuery.Text = "Select SKIP " & TxtSQL_SkipLimiter.Text & " * from CSILAGER;"
         ElseIf Val(TxtSQL_SkipLimiter.Text) = 0 Then
             TxtSQLQuery.Text = "Select first " & TxtSQL_Limiter.Text & " * from CSILAGER;"
         Else

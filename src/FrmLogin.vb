@@ -86,7 +86,7 @@ Public Class FrmLogin
     ProtokollDateienLoeschenAltervonTagen = CInt(FBGetProgrammParameter("Protokolldateien_Loeschen_Tage", FBProgramParameterType.DOUBLE, "APPPARAMETER", Nothing))
     If ProtokollDateienLoeschenAltervonTagen = 0 Then
       ProtokollDateienLoeschenAltervonTagen = 15
-      FBSetProgrammParameter("Protokolldateien_Loeschen_Tage", FBProgramParameterType.DOUBLE, 60, "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("Protokolldateien_Loeschen_Tage", FBProgramParameterType.DOUBLE, ProtokollDateienLoeschenAltervonTagen, "APPPARAMETER", Nothing)
     End If
     ' Only files with the TXT extension in the log folder are removed, by age in days.
     DeleteFilesAfterXDays(CommonAppDataFolder & "\Protokoll", ProtokollDateienLoeschenAltervonTagen, "TXT")

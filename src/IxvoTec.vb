@@ -40,8 +40,8 @@ Module IxvoTec
     End Sub
     ''' <summary>
     ''' Builds FBcsb and sets FBserver and FBDatenbankzugriff_Embedded. FBArtikelLagerDBOeffnen
-    ''' reads both, so this must run before it. With no INI file, or an INI without FBServer, the
-    ''' embedded database file under CommonAppDataFolder is used.
+    ''' reads both and FBcsb's user and password, so this must run before it. With no INI file, or
+    ''' an INI without FBServer, the embedded database file under CommonAppDataFolder is used.
     ''' </summary>
     Public Sub FB_Database_Connectionstring()
 
@@ -118,8 +118,11 @@ Module IxvoTec
             Meldung = "Embedded Datenbank wird verwendet."
             Protokoll.WriteEntryProcedure(Meldung, 999)
         End If
-        FBcsb.UserID = "SYSDBA"
-        FBcsb.Password = "masterkey"
+        ' User and password come from the INI file; without the file or these keys, Firebird's
+        ' default administrator signs in.
+        INIAcc = New INIAccess
+        FBcsb.UserID = INIAcc.INIRead(INIFile, "Database", "FBUser", "SYSDBA")
+        FBcsb.Password = INIAcc.INIRead(INIFile, "Database", "FBPassword", "masterkey")
         FBcsb.Dialect = 3
 
 
@@ -537,8 +540,9 @@ Module IxvoTec
             Meldung = "Embedded Datenbank wird verwendet."
             Protokoll.WriteEntryProcedure(Meldung, 999)
         End If
-        FBcsb_ArtikelLager.UserID = "SYSDBA"
-        FBcsb_ArtikelLager.Password = "masterkey"
+        ' Signs in as the main database does (FB_Database_Connectionstring).
+        FBcsb_ArtikelLager.UserID = FBcsb.UserID
+        FBcsb_ArtikelLager.Password = FBcsb.Password
         FBcsb_ArtikelLager.Dialect = 3
 
         Try

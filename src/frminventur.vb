@@ -98,7 +98,8 @@ Public Class FrmInventur
                         ' runs, so that handler treats this Enter as a lookup.
                         Barcode_wird_gerade_gelesen = False
                         TxtBarCd.Text = TxtBarCd.Text.Replace(BarcodePräfix, "")
-                        TxtBarCd.Text = TxtBarCd.Text.Replace(BarcodeSuffix, "")
+                        ' Replace leaves the text as it is when no suffix is set.
+                        TxtBarCd.Text = Replace(TxtBarCd.Text, BarcodeSuffix, "")
 
                         Protokoll.WriteEntry("Das Einlesen vom Barcodescanner ist beendet. - Inhalt vom Textfeld: " & TxtBarCd.Text, 999)
 

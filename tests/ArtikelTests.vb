@@ -47,8 +47,15 @@ Public Class ArtikelTests
         Assert.Equal("büro+ Anzahl Artikel: 12 Anzahl Gebinde: 7", f.lblbPArtikelTabelle.Text)
         Assert.True(f.cmdArtikelundGebindeÜbernehmen.Enabled)
         FBExecuteSQLNonQuery("INSERT INTO CSIARTIKEL (ARTNR, BARCD) SELECT ARTNR, 'alt' FROM (SELECT '9' AS ARTNR FROM RDB$DATABASE UNION SELECT '8' FROM RDB$DATABASE)", FB_CON_ArtikelLager, "")
+        ' The exit button while the worker writes: the form stays open and the load goes on.
+        Dim Beenden As Boolean = True
+        AddHandler f.BGWArtikelladen.ProgressChanged, Sub(o, e)
+                                                           If Beenden Then f.CmdExit.PerformClick()
+                                                           Beenden = False
+                                                       End Sub
         f.cmdAlleEinlesen.PerformClick()
         f.cmdArtikelundGebindeÜbernehmen.PerformClick()
+        Assert.False(f.IsDisposed)
         Assert.Equal("Einlesen fertig", f.LblFortschritt.Text)
         Assert.Equal("lokale Tabelle Anzahl Artikel (inkl. Gebinde): 19", f.LblLokaleTabelle.Text)
 

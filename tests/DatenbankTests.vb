@@ -39,8 +39,12 @@ Public Class DatenbankTests
     <Fact>
     Public Sub MitIniDateiArbeitetDasProgrammAufDemFirebirdServer()
         Dim Ini As String = IO.Path.Combine(Testumgebung.Neu(), "Datenbank", "IxvoTec.INI")
-        IO.File.WriteAllText(Ini, "[Database]" & vbNewLine & "FBServer=localhost" & vbNewLine)
         FBConnection.Close()
+        ' User and password come from the INI file: the server refuses a wrong password.
+        IO.File.WriteAllText(Ini, "[Database]" & vbNewLine & "FBServer=localhost" & vbNewLine & "FBUser=SYSDBA" & vbNewLine & "FBPassword=falsch" & vbNewLine)
+        FB_Database_Connectionstring()
+        Assert.False(FBConnectToDatabase(FBcsb.ToString))
+        IO.File.WriteAllText(Ini, "[Database]" & vbNewLine & "FBServer=localhost" & vbNewLine)
         FB_Database_Connectionstring()
         Assert.Equal("IXVOTEC", FBcsb.Database)
         Assert.Equal("localhost", FBcsb.DataSource)

@@ -44,21 +44,17 @@ Public Class FormulareTests
         Einst.CmdExit.PerformClick()
     End Sub
 
-    ''' <summary>Starts the stand-in update server on a free local port and routes the program's update requests to it (the proxy setting);
-    ''' with Https on port 443 for the help menu's https addresses, reached directly (www.updates.example on 127.0.0.1, as .ci/run sets up).</summary>
-    Private Shared Function UpdateserverStarten(Version As String, Optional Https As Boolean = False) As Diagnostics.Process
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim Port As Integer = If(Https, 443, CType(l.LocalEndpoint, Net.IPEndPoint).Port)
-        l.Stop()
-        Dim psi As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ " & Port) With {
+    ''' <summary>Starts the stand-in update server over https on port 443 for the program's https addresses, reached directly, without a proxy
+    ''' (www.updates.example on 127.0.0.1, as .ci/run sets up).</summary>
+    Private Shared Function UpdateserverStarten(Version As String) As Diagnostics.Process
+        Dim psi As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ 443") With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         psi.EnvironmentVariables("UPDATESERVER_HOST") = "+"
         psi.EnvironmentVariables("UPDATESERVER_VERSION") = Version
-        If Https Then psi.EnvironmentVariables("UPDATESERVER_HTTPS") = "1"
+        psi.EnvironmentVariables("UPDATESERVER_HTTPS") = "1"
         Dim p = Diagnostics.Process.Start(psi)
         Assert.StartsWith("Ersatz-Updateserver", p.StandardOutput.ReadLine())
-        Net.WebRequest.DefaultWebProxy = If(Https, New Net.WebProxy, New Net.WebProxy("localhost", Port))
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy
         Return p
     End Function
 
@@ -85,6 +81,7 @@ Public Class FormulareTests
             Assert.Contains("Beispieleintrag des Ersatz-Updateservers", Neuerungen)
         Finally
             Server.Kill()
+            Server.WaitForExit()
         End Try
         Ergebnis = Nothing
         Server = UpdateserverStarten("2006")
@@ -96,6 +93,7 @@ Public Class FormulareTests
             Assert.Null(Ergebnis)
         Finally
             Server.Kill()
+            Server.WaitForExit()
             Net.WebRequest.DefaultWebProxy = Vorher
         End Try
     End Sub
@@ -112,7 +110,7 @@ Public Class FormulareTests
                                      Return True
                                  End Function)
         For Each Version In {"2007", "2006"}
-            Dim Server = UpdateserverStarten(Version, True)
+            Dim Server = UpdateserverStarten(Version)
             Try
                 Haupt.ToolStripMenuItemAufNeueVersionPrüfen.PerformClick()
             Finally
@@ -135,7 +133,7 @@ Public Class FormulareTests
                                      f.Close()
                                      Return True
                                  End Function)
-        Dim Server = UpdateserverStarten("2007", True)
+        Dim Server = UpdateserverStarten("2007")
         Try
             Haupt.ToolStripMenuItemChangeLogNeuerungenAnsehen.PerformClick()
         Finally

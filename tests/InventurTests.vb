@@ -304,5 +304,14 @@ Public Class InventurTests
         Assert.Equal("2", f.TxtMge.Text)
         Schliessen(f)
         Assert.Equal(24.0, Zaehlungen.Rows(0)("MGE"))
+        ' A prefix without a suffix (as an earlier version saved it): Enter still ends the scan.
+        Einstellung("BARCODESUFFIX", "")
+        f = Oeffnen(h)
+        f.TxtBarCd.Text = "<"
+        Taste(f, Keys.OemBackslash)
+        f.TxtBarCd.Text = "<4001"
+        Taste(f, Keys.Enter)
+        Assert.Equal("4001", f.TxtBarCd.Text)
+        Schliessen(f)
     End Sub
 End Class

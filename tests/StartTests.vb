@@ -167,6 +167,8 @@ Public Class StartTests
         Haupt.cmdInventur.PerformClick()
         Dim Zaehlung As Form = AnzeigeFormular
         Testumgebung.Warten(300)
+        ' The count fills the window between the menu bar and the status bar.
+        Assert.Equal(Haupt.ClientSize.Height - Haupt.StatusStrip.Height, Zaehlung.Bottom)
         For Each Feld In {({"InventurBPArtNr", "1000"}), ({"InventurBPMge", "3"}), ({"InventurBPLagNr", "1"})}
             GetType(FrmInventur).GetField(Feld(0), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Zaehlung, Feld(1))
         Next
