@@ -159,7 +159,8 @@ Public Class FrmAbgleich
         ' From the fourth click on, a worker that is still busy is replaced by a new instance.
         ' Assigning to a WithEvents field moves the Handles-bound handlers to the new object. From
         ' then on the old worker's progress and completion events no longer reach this form, so
-        ' they no longer set the status fields.
+        ' they no longer set the status fields. The count stays above 3, which ends the waiting
+        ' step's loop, and that step runs its own abort routine.
         If Abbruch_Angefordert_Counter > 3 Then
             If BGW2_Artikel_Fuellen.IsBusy Then
                 BGW2_Artikel_Fuellen.Dispose()
@@ -175,8 +176,6 @@ Public Class FrmAbgleich
                     .WorkerSupportsCancellation = True
                 }
             End If
-            ' Resets the click counter to 0, turns Abbruch off and leaves step 3 disabled.
-            Artikelabgleich_Abbruch_2()
 
         End If
 
@@ -451,6 +450,15 @@ Public Class FrmAbgleich
                         LL_GetVariables_From_BP("LAGER" & Lagsplit, "ARTIKEL_LAGER_" & Lagsplit, False, Artikelvariablen_LL, mahnsperre, False)
                     End If
                 Next
+
+                ' The lookups above left the range of BPLagNr and moved the cursor of the walk: the
+                ' range set before the walk applies again, on the same index, and the cursor goes back
+                ' to this article's stock row.
+                BPLager.ApplyRange()
+                BPLager.SetKey()
+                CType(BPLager.Fields("LagNr"), AutoField).AsString = BPLagNr
+                CType(BPLager.Fields("ArtNr"), AutoField).AsString = artnr
+                BPLager.GotoNearest()
             End If
 
 
@@ -683,11 +691,15 @@ naechsterloop:
                 i += 1
             Next
 
-            ' Left(..., Length - 1) drops the trailing comma of each list.
-            InsertZeile = Strings.Left(InsertZeile, InsertZeile.Length - 1) & ") values ("
-            InsertValues = Strings.Left(InsertValues, InsertValues.Length - 1)
+            ' Left(..., Length - 1) drops the trailing comma of each list. An article for which no
+            ' assignment gave a value (i = 0) has no list and is not counted as taken over.
+            If i > 0 Then
+                InsertZeile = Strings.Left(InsertZeile, InsertZeile.Length - 1) & ") values ("
+                InsertValues = Strings.Left(InsertValues, InsertValues.Length - 1)
 
-            InsertZeile = InsertZeile & InsertValues & ");" 'nur für das Protokoll
+                InsertZeile = InsertZeile & InsertValues & ");" 'nur für das Protokoll
+                UebernommeneArtikel += 1
+            End If
 
 
 Schleifenende:
@@ -914,8 +926,8 @@ Schleifenende:
         cmd3_Artikel_2_Tablet.BackColor = Color.LightGray
         cmd3_Artikel_2_Tablet.Enabled = False
 
-        ' With an Abbruch count above 0 on entry, the whole run is skipped, and the lines after
-        ' this block mark the step green and reset the count.
+        ' With an Abbruch count above 0 on entry, the run is skipped and the step is aborted, which
+        ' resets the count for the next click.
         If Abbruch_Angefordert_Counter <= 0 Then
 
             ' Both workers walk BPLager and share Meldung and the Abbruch counter. Buttons stay
@@ -966,6 +978,9 @@ Schleifenende:
                 }
             End If
 
+            ' Meldung still holds the status text above; the worker takes a nonempty one as an
+            ' earlier error.
+            Meldung = ""
             BGW2_Artikel_Fuellen.RunWorkerAsync()
 
             ' Waits on the UI thread while pumping messages, so progress events, the Abbruch
@@ -1001,6 +1016,9 @@ Schleifenende:
                     Exit Sub
                 End If
             End If
+        Else
+            Artikelabgleich_Abbruch_2()
+            Exit Sub
         End If
 
         PBarFortschritt.Enabled = False
@@ -1150,6 +1168,8 @@ Schleifenende:
                 }
             End If
 
+            ' As in step 2: the status text above is no earlier error.
+            Meldung = ""
             BGW5_Inventurabgleich.RunWorkerAsync()
 
             ' Same wait as in step 2; BGW_Inventurabgleich_Status is set by the completion
@@ -1180,6 +1200,10 @@ Schleifenende:
                     Exit Sub
                 End If
             End If
+        Else
+            ' As in step 2, an Abbruch count on entry aborts the step.
+            Inventurabgleich_Abbruch_5()
+            Exit Sub
         End If
 
         PBarFortschritt.Enabled = False
@@ -1222,7 +1246,8 @@ Schleifenende:
             worker.ReportProgress(0, p)
 
             Protokoll.WriteErrorEntry(Meldung)
-            cmd5_InvDatenVerarbeiten.BackColor = Color.LightPink
+            ' This runs on the worker thread; the button is coloured on the UI thread.
+            Me.Invoke(Sub() cmd5_InvDatenVerarbeiten.BackColor = Color.LightPink)
 
             e.Result = 50
             Exit Sub

@@ -273,8 +273,10 @@ Public Class FrmEinstSyncArtikUpload
       sqlCommand = New FbCommand(queryString)
       sqlCommand.Parameters.AddWithValue("@FELDZUWEISUNG", txtFeldzuweisung.Text)
       sqlCommand.Parameters.AddWithValue("@ID", CInt(lblID.Text))
+      ' A failed update leaves the dataset row as it was.
       If FBExecuteQueryWithParameter(sqlCommand).Result = False Then
          sqlCommand.Dispose()
+         Exit Sub
       End If
       sqlCommand.Dispose()
       ' Rows.Find needs a primary key on the table, matched here against the ID.

@@ -265,8 +265,10 @@ Public Class FrmEinstSyncLagerUpload
         ' holds its placeholder text.
         Command.Parameters.AddWithValue("@ID", CInt(lblID.Text))
 
+        ' A failed update leaves the cached row as it was.
         If Not FBExecuteQueryWithParameter(Command).Result Then
             Command.Dispose()
+            Exit Sub
         End If
         Command.Dispose()
 
@@ -563,13 +565,13 @@ Public Class FrmEinstSyncLagerUpload
         lblVorschau.Text = ""
         ComboBPVorschauDemoArtikNr.BackColor = Color.LightGreen
         'Combo mit Lagern setzen.
-        ComboBPVorschauDemoLagerNr.Items.Clear()
         If BPLager.IsRanged Then
             BPLager.CancelRange()
         End If
         ' Detached so that clearing and refilling the list starts no warehouse lookups. On the
         ' no-warehouse exit below it stays detached until the next successful refill.
         RemoveHandler ComboBPVorschauDemoLagerNr.TextChanged, AddressOf ComboBPVorschauDemoLagerNr_TextChanged
+        ComboBPVorschauDemoLagerNr.Items.Clear()
         BPLager.First()
         BPLager.Indices("ArtNrLagNr").Select()
         BPLager.SetKey()
@@ -641,7 +643,7 @@ Public Class FrmEinstSyncLagerUpload
         BPLager.Fields("LagNr").AsString = BPVorschauDemoLagerNr
         If BPLager.GotoKey = False Then
             lblVorschau.Text = "<DAS LAGER KANN NICHT GEFUNDEN WERDEN>"
-            ComboBPVorschauDemoArtikNr.BackColor = Color.LightPink
+            ComboBPVorschauDemoLagerNr.BackColor = Color.LightPink
             lblVorschau.BackColor = Color.LightPink
             cmdLL_FX.Enabled = False
             Exit Sub
@@ -676,7 +678,8 @@ Public Class FrmEinstSyncLagerUpload
             lblVorschau.Text = Strresult
             lblVorschau.BackColor = Color.LightGreen
         Catch exp As Exception
-            lblVorschau.BackColor = Color.Pink
+            lblVorschau.Text = "FEHLER:" & exp.Message
+            lblVorschau.BackColor = Color.LightPink
         End Try
 
     End Sub

@@ -191,7 +191,12 @@ Partial Module IxvoTec
             t.Columns.Add("FEHLERSTATUS", GetType(Integer))
             DGVStatusDataset.Tables.Add(t)
         End If
-        DGVStatusDataset.Tables(Name).Rows.Add(Now, Text, CInt(Farbe))
+        ' By name: FrmAbgleich.DGVEinstellen makes the table with an ID column in front.
+        Dim Zeile As DataRow = DGVStatusDataset.Tables(Name).NewRow
+        Zeile("UHRZEIT") = Now
+        Zeile("EREIGNIS") = Text
+        Zeile("FEHLERSTATUS") = CInt(Farbe)
+        DGVStatusDataset.Tables(Name).Rows.Add(Zeile)
     End Sub
 End Module
 

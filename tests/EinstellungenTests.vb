@@ -168,6 +168,12 @@ Public Class EinstellungenTests
         Assert.Equal(LagNr, Seite.lblVorschau.Text)
         Seite.txtFeldzuweisung.Text = "LAGER.Gibtsnicht"
         Assert.NotEqual(Drawing.Color.LightGreen, Seite.lblVorschau.BackColor)
+        ' A store without a row of the demo article marks the store, not the article.
+        Dim Lager As String = Seite.ComboBPVorschauDemoLagerNr.Text
+        Seite.ComboBPVorschauDemoLagerNr.Text = "9 - Gibt es nicht"
+        Assert.Equal(Drawing.Color.LightPink, Seite.ComboBPVorschauDemoLagerNr.BackColor)
+        Assert.Equal(Drawing.Color.LightGreen, Seite.ComboBPVorschauDemoArtikNr.BackColor)
+        Seite.ComboBPVorschauDemoLagerNr.Text = Lager
         Einst.CmdExit.PerformClick()
         Assert.Equal(Seite.ComboBPVorschauDemoLagerNr.Text, Wert("BPVORSCHAUDEMOLAGERNR"))
     End Sub
