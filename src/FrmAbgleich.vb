@@ -302,17 +302,17 @@ Public Class FrmAbgleich
         Dim i As Integer
         Dim e1 As Integer
         Dim UebernommeneArtikel As Integer
-        Dim Feldzuweisung_Formatt As String
-        Dim Artikelvariablen_Bp As New List(Of String)
+        Dim Feldzuweisung_Typ As String
+        Dim Tabellen_fuer_variablenliste As New List(Of String)
         Dim Artikelvariablen_LL As New List(Of String)
-        Dim altast As String = ""
+        Dim Artikelfelder_Unique As String = ""
         Dim sql As String
         Dim Zielvariable As String = ""
         Dim InsertZeile As String = ""
         Dim InsertValues As String = ""
-        Dim mahnsperre As Boolean
+        Dim LeerDefinieren As Boolean
         Dim Feldzuweisung As DataRow
-        Dim InaktivFlag As Boolean = False
+        Dim Lagerfaehig As Boolean = False
         Dim zwischenergebnisD As Double
         Dim zwischenergebnisT As Date = Nothing
         Dim zwischenergebnisI As Integer
@@ -370,11 +370,11 @@ Public Class FrmAbgleich
         p.Labeltext = "Artikel"
         worker.ReportProgress(0, p)
 
-        Artikelvariablen_Bp.Add("CsProduct")
+        Tabellen_fuer_variablenliste.Add("CsProduct")
         Artikelvariablen_LL.Clear()
 
-        Artikelvariablen_LL = GetBenötigteZuweisungsVariablen(Artikelvariablen_Bp, Nothing, "ARTIKEL", "", False, Nothing)
-        altast = ListOf2String(Artikelvariablen_LL, ","c)
+        Artikelvariablen_LL = GetBenötigteZuweisungsVariablen(Tabellen_fuer_variablenliste, Nothing, "ARTIKEL", "", False, Nothing)
+        Artikelfelder_Unique = ListOf2String(Artikelvariablen_LL, ","c)
 
         'Felder für CSProduct abfragen
         sql = "Select * from Feldzuweisungen where (zielTabelle='CsProduct') and char_length(FELDZUWEISUNG)>0 and UPPER(INAKTIV)<>'TRUE' and UPORDOWN='UP'  and invisible=0 order by feldname;"
@@ -405,10 +405,10 @@ Public Class FrmAbgleich
             End If
 
             ' With the BPArtikel_nur_LagFaehig parameter set, only articles whose LagKz is true
-            ' are taken; InaktivFlag holds LagKz here.
+            ' are taken.
             If LagerFaehigeArtikelEinlesen Then
-                InaktivFlag = BooleanNotDBnull(CType(BPArtikel.Fields("LagKz"), AutoField).Value, False)
-                If Not InaktivFlag Then
+                Lagerfaehig = BooleanNotDBnull(CType(BPArtikel.Fields("LagKz"), AutoField).Value, False)
+                If Not Lagerfaehig Then
                     Meldung = "Der Artikel hat den Haken 'Lagerfähig' nicht gesetzt - er wird übersprungen."
                     Protokoll.WriteEntry(Meldung, 999)
                     GoTo Schleifenende
@@ -421,12 +421,12 @@ Public Class FrmAbgleich
             LL_GetVariables_From_BP("ARTIKEL", "ARTIKEL", True, Artikelvariablen_LL, False, False)
 
             'Stammlager
-            If altast.Contains("ARTIKEL_LAGER") Then
+            If Artikelfelder_Unique.Contains("ARTIKEL_LAGER") Then
 
                 Dim Lagsplit As String
 
                 For Each Lagsplit In BPLager_Stammlagerliste
-                    If altast.Contains("ARTIKEL_LAGER_" & Lagsplit) Then
+                    If Artikelfelder_Unique.Contains("ARTIKEL_LAGER_" & Lagsplit) Then
 
                         BPLager.First()
 
@@ -437,17 +437,17 @@ Public Class FrmAbgleich
                         CType(BPLager.Fields("LagNr"), AutoField).AsString = Lagsplit
                         CType(BPLager.Fields("ArtNr"), AutoField).AsString = artnr
 
-                        ' mahnsperre is True when BPLager has no row for this Stammlager and
+                        ' LeerDefinieren is True when BPLager has no row for this Stammlager and
                         ' article; it is passed on when that warehouse's variables are loaded.
                         If BPLager.GotoKey() Then
-                            mahnsperre = False
+                            LeerDefinieren = False
                         Else
-                            mahnsperre = True
+                            LeerDefinieren = True
                             Meldung = "Bei diesem Artikel gibt es kein Stammlager: " & Lagsplit
                             Protokoll.WriteEntryProcedure(Meldung, 999)
                         End If
 
-                        LL_GetVariables_From_BP("LAGER" & Lagsplit, "ARTIKEL_LAGER_" & Lagsplit, False, Artikelvariablen_LL, mahnsperre, False)
+                        LL_GetVariables_From_BP("LAGER" & Lagsplit, "ARTIKEL_LAGER_" & Lagsplit, False, Artikelvariablen_LL, LeerDefinieren, False)
                     End If
                 Next
 
@@ -464,8 +464,8 @@ Public Class FrmAbgleich
 
             'Lieferantenzuweisungsliste
 
-            If altast.Contains("ARTIKELLIEFERANTEN") Then
-                mahnsperre = True
+            If Artikelfelder_Unique.Contains("ARTIKELLIEFERANTEN") Then
+                LeerDefinieren = True
                 BPArtikelLieferanten.First()
                 CType(BPArtikelLieferanten.Indices("ArtNrAdrNr"), BpNT.AutoIndex).Select()
                 BPArtikelLieferanten.SetKey()
@@ -475,19 +475,19 @@ Public Class FrmAbgleich
 
                 ' KeyFieldCount = 1 lets GotoKey stop at the first supplier row of the article,
                 ' searched with the upper-cased number. The loop then walks that article's rows,
-                ' and mahnsperre ends up False only when one of them has StdKz set.
+                ' and LeerDefinieren ends up False only when one of them has StdKz set.
                 If BPArtikelLieferanten.GotoKey() Then
                     While BPArtikelLieferanten.Eof = False And StringNOTDBNull(CType(BPArtikelLieferanten.Fields("ArtNr"), BpNT.AutoField).Text, "") = artnr.ToUpper
 
                         If BooleanNotDBnull(CType(BPArtikelLieferanten.Fields("StdKz"), BpNT.AutoField).Value, False) Then
-                            mahnsperre = False
+                            LeerDefinieren = False
                             Exit While
                         End If
                         BPArtikelLieferanten.Next()
                     End While
                 End If
 
-                LL_GetVariables_From_BP("ARTIKELLIEFERANTEN", "ARTIKELLIEFERANTEN", False, Artikelvariablen_LL, mahnsperre, False)
+                LL_GetVariables_From_BP("ARTIKELLIEFERANTEN", "ARTIKELLIEFERANTEN", False, Artikelvariablen_LL, LeerDefinieren, False)
 
             End If
 
@@ -500,28 +500,28 @@ Public Class FrmAbgleich
 
                     ' Substring test on the upper-cased list: for e1 = 1, "MANDANT_ARTAP1" also
                     ' matches a requested "MANDANT_ARTAP12".
-                    If InStr(altast.ToUpper, "MANDANT_ARTAP" & e1.ToString) > 0 Then
+                    If InStr(Artikelfelder_Unique.ToUpper, "MANDANT_ARTAP" & e1.ToString) > 0 Then
 
                         Try
 
-                            mahnsperre = False
+                            LeerDefinieren = False
                             If BPMandant_ArtAP.IsRanged Then BPMandant_ArtAP.CancelRange()
 
                             CType(BPMandant_ArtAP.Indices("NR"), BpNT.AutoIndex).Select()
                             BPMandant_ArtAP.SetKey()
                             ' A null VgbAusPVar field becomes -1. If no Mandant_ArtAP record
-                            ' matches, mahnsperre is True when this variant's variables are
+                            ' matches, LeerDefinieren is True when this variant's variables are
                             ' loaded. An exception for one variant is swallowed and the next
                             ' variant is tried.
                             CType(BPMandant_ArtAP.Fields("Nr"), BpNT.AutoField).AsInteger = IntegerNotDBNull(CType(BPArtikel.Fields("VgbAusPVar" & e1), BpNT.AutoField).Value, -1)
 
                             If Not BPMandant_ArtAP.GotoKey Then
                                 zwischenergebnisS = zwischenergebnisS & e1.ToString & ","
-                                mahnsperre = True
+                                LeerDefinieren = True
 
                             End If
 
-                            LL_GetVariables_From_BP("ARTIKEL_MANDANT_ARTAP" & e1.ToString, "ARTIKEL_MANDANT_ARTAP" & e1.ToString, False, Artikelvariablen_LL, mahnsperre, False)
+                            LL_GetVariables_From_BP("ARTIKEL_MANDANT_ARTAP" & e1.ToString, "ARTIKEL_MANDANT_ARTAP" & e1.ToString, False, Artikelvariablen_LL, LeerDefinieren, False)
 
 
                         Catch yy As Exception
@@ -547,9 +547,9 @@ Public Class FrmAbgleich
 
                     ' Zielvariablen - also die Felder in der ASA Artikelliste
                     ' Aufteilen der Artikelzuweisung in Ziel und Formel
-                    Feldzuweisung_Formatt = Feldzuweisung.Item("FeldTyp").ToString.ToUpper()
+                    Feldzuweisung_Typ = Feldzuweisung.Item("FeldTyp").ToString.ToUpper()
 
-                    Select Case Feldzuweisung_Formatt
+                    Select Case Feldzuweisung_Typ
 
                         Case "DOUBLE"
 

@@ -133,7 +133,7 @@ Public Class FrmEinstSyncLagerUpload
     ''' </summary>
     Public Sub DGVFuellen()
         Dim strsql As String
-        Dim Ausgeblendet As New List(Of String)
+        Dim Feldnamen As New List(Of String)
 
         HashSpaltenindex.Clear()
 
@@ -143,22 +143,22 @@ Public Class FrmEinstSyncLagerUpload
 
         FBFillDataset("FELDZUWEISUNGEN", 110, "", strsql, "", Nothing, Nothing)
 
-        Ausgeblendet.Clear()
+        Feldnamen.Clear()
         'In dem Grid folgende Spalten anzeigen:
-        Ausgeblendet.Add("FELDNAME")
-        Ausgeblendet.Add("FELDTYP")
-        Ausgeblendet.Add("FELDBESCHREIBUNG")
-        Ausgeblendet.Add("ZIELTABELLE")
-        Ausgeblendet.Add("FELDLAENGE")
-        Ausgeblendet.Add("FELDZUWEISUNG")
-        Ausgeblendet.Add("VORGABE")
-        Ausgeblendet.Add("CHANGETIME")
-        Ausgeblendet.Add("ID")
-        Ausgeblendet.Add("USEDIDENTIFIERS")
-        Ausgeblendet.Add("POSSIBLEVALUES")
-        Ausgeblendet.Add("GESPERRT")
+        Feldnamen.Add("FELDNAME")
+        Feldnamen.Add("FELDTYP")
+        Feldnamen.Add("FELDBESCHREIBUNG")
+        Feldnamen.Add("ZIELTABELLE")
+        Feldnamen.Add("FELDLAENGE")
+        Feldnamen.Add("FELDZUWEISUNG")
+        Feldnamen.Add("VORGABE")
+        Feldnamen.Add("CHANGETIME")
+        Feldnamen.Add("ID")
+        Feldnamen.Add("USEDIDENTIFIERS")
+        Feldnamen.Add("POSSIBLEVALUES")
+        Feldnamen.Add("GESPERRT")
 
-        HashSpaltenindex = Formular_DGVFuellen(Ausgeblendet, "")
+        HashSpaltenindex = Formular_DGVFuellen(Feldnamen, "")
 
         DGVFelder.DataSource = FBDataset.Tables("FELDZUWEISUNGEN")
     End Sub
@@ -253,7 +253,7 @@ Public Class FrmEinstSyncLagerUpload
     Public Sub FeldzuweisungSpeichern()
         Dim strsql As String
         Dim Command As FbCommand
-        Dim DS As DataRow
+        Dim DatasetRow As DataRow
 
         strsql = "Update Feldzuweisungen set "
         strsql = strsql & " FELDZUWEISUNG=@FELDZUWEISUNG "
@@ -275,12 +275,12 @@ Public Class FrmEinstSyncLagerUpload
         ' Rows.Find needs a primary key on the table. The cached row is updated so the grid shows
         ' the new text without reloading. CHANGETIME is set only in this cached row, not in the
         ' database.
-        DS = FBDataset.Tables("FELDZUWEISUNGEN").Rows.Find(CInt(lblID.Text))
-        If Not IsNothing(DS) Then
-            DS.BeginEdit()
-            DS.Item("FELDZUWEISUNG") = txtFeldzuweisung.Text
-            DS.Item("CHANGETIME") = Now()
-            DS.EndEdit()
+        DatasetRow = FBDataset.Tables("FELDZUWEISUNGEN").Rows.Find(CInt(lblID.Text))
+        If Not IsNothing(DatasetRow) Then
+            DatasetRow.BeginEdit()
+            DatasetRow.Item("FELDZUWEISUNG") = txtFeldzuweisung.Text
+            DatasetRow.Item("CHANGETIME") = Now()
+            DatasetRow.EndEdit()
         End If
 
     End Sub
@@ -457,10 +457,10 @@ Public Class FrmEinstSyncLagerUpload
     Private Sub CmdCheckAllForErrors_Click(sender As System.Object, e As System.EventArgs) Handles cmdCheckAllForErrors.Click
         Dim Row As Integer
 
-        Dim LLFehlerLayouts As New List(Of String)
-        Dim LLFehlerLayoutsString As String
+        Dim FeldListe As New List(Of String)
+        Dim Feld As String
 
-        LLFehlerLayouts.Clear()
+        FeldListe.Clear()
 
         ' Compares against the exact text set when the demo article lookup fails.
         Select Case lblVorschau.Text
@@ -493,21 +493,21 @@ Public Class FrmEinstSyncLagerUpload
             DGVFelder.Refresh()
 
             If lblVorschau.BackColor = Color.LightPink Then
-                If Not LLFehlerLayouts.Contains(lblFeldname.Text) Then
-                    LLFehlerLayouts.Add(lblFeldname.Text)
+                If Not FeldListe.Contains(lblFeldname.Text) Then
+                    FeldListe.Add(lblFeldname.Text)
                 End If
             End If
         Next
 
         Cursor.Current = Cursors.Default
 
-        If LLFehlerLayouts.Count = 0 Then
+        If FeldListe.Count = 0 Then
             Meldung = "Alle Felder konnten zugewiesen werden."
         Else
-            LLFehlerLayouts.Sort()
+            FeldListe.Sort()
             Meldung = "Folgende Felder enthalten Fehler:" & vbNewLine
-            For Each LLFehlerLayoutsString In LLFehlerLayouts
-                Meldung = Meldung & LLFehlerLayoutsString & vbNewLine
+            For Each Feld In FeldListe
+                Meldung = Meldung & Feld & vbNewLine
             Next
         End If
         MessageBox.Show(Meldung)

@@ -224,7 +224,7 @@ Public Class FrmFillArticles
         Dim EinhFaktor As Double = 0
         Dim Uebernehmen As Boolean = False
         Dim aktMenge As Double = 0
-        Dim aktArtikelGrp As String = ""
+        Dim aktTextwert As String = ""
 
         ''speichert die Felder, welche aus der Feldzuweisung kommen
         Dim einzulesendeFelder_Artikelabgleich_Artikeldaten As New List(Of String)
@@ -254,7 +254,7 @@ Public Class FrmFillArticles
         'performance messen
         Dim stw As New Stopwatch
 
-        Dim Artikel_nach_Artnr_einlesen As Boolean = False
+        Dim Nur_geaenderte_Artikel As Boolean = False
 
         Dim aktIDList As New List(Of String)
 
@@ -406,7 +406,7 @@ Public Class FrmFillArticles
             BPArtikel.Indices("Nr").Select()
             BPArtikel.First()
 
-            Artikel_nach_Artnr_einlesen = False
+            Nur_geaenderte_Artikel = False
         Else
             BPArtikel.First()
             BPArtikel.Indices("LtzAend").Select()
@@ -418,7 +418,7 @@ Public Class FrmFillArticles
 
             ' In the incremental case the local rows of each article are deleted before it is
             ' rewritten, because the tables were not emptied beforehand.
-            Artikel_nach_Artnr_einlesen = True
+            Nur_geaenderte_Artikel = True
         End If
 
         Anzahl_Artikel = BPArtikel.RecordCount
@@ -445,7 +445,7 @@ Public Class FrmFillArticles
             aktEinheit = ""
             EinhFaktor = 1
 
-            If Artikel_nach_Artnr_einlesen Then
+            If Nur_geaenderte_Artikel Then
                 ''wurde der Artikel schon einmal geschrieben, dann erst löschen und dann neu einlesen
                 If aktIDList.Contains(aktArtnr) = False Then
                     strSQL = "Delete from csiartikel where csiartikel.artnr='" & aktArtnr.Replace("'", "''") & "';"
@@ -511,11 +511,11 @@ Public Class FrmFillArticles
                     End Try
                     Artikelwerte.Add(AktFeldname, aktMenge)
                 Else
-                    aktArtikelGrp = ""
+                    aktTextwert = ""
 
                     Try
                         ' A ¶ in the mapping result becomes a line break.
-                        aktArtikelGrp = Replacestr(StringNOTDBNull(LL.EvaluateExpression(row_Artikel("Feldzuweisung").ToString, True), ""), "¶", vbNewLine)
+                        aktTextwert = Replacestr(StringNOTDBNull(LL.EvaluateExpression(row_Artikel("Feldzuweisung").ToString, True), ""), "¶", vbNewLine)
                     Catch ex As Exception
                         Meldung = "Es gab einen Fehler beim Versuch die Artikelfeldzuweisung für " & AktFeldname & " zu machen. " & vbNewLine
                         Meldung = Meldung & "Das Zielfeld ist vom Typ: STRING" & vbNewLine
@@ -524,11 +524,11 @@ Public Class FrmFillArticles
                         Protokoll.WriteErrorEntry(Meldung)
                         GoTo WeitereFeldzuweisung
                     End Try
-                    aktArtikelGrp = aktArtikelGrp.Trim
-                    Artikelwerte.Add(AktFeldname, aktArtikelGrp)
+                    aktTextwert = aktTextwert.Trim
+                    Artikelwerte.Add(AktFeldname, aktTextwert)
                     ''Artikeleinheit holen
                     If AktFeldname = "EINH" Then
-                        aktEinheit = aktArtikelGrp
+                        aktEinheit = aktTextwert
                     End If
                 End If
 
@@ -705,9 +705,9 @@ WeitereFeldzuweisung:
                                 End Try
                                 Artikelwerte.Add(AktFeldname, aktMenge)
                             Else
-                                aktArtikelGrp = ""
+                                aktTextwert = ""
                                 Try
-                                    aktArtikelGrp = Replacestr(StringNOTDBNull(LL.EvaluateExpression(row_Artikel("Feldzuweisung").ToString, True), ""), "¶", vbNewLine)
+                                    aktTextwert = Replacestr(StringNOTDBNull(LL.EvaluateExpression(row_Artikel("Feldzuweisung").ToString, True), ""), "¶", vbNewLine)
                                 Catch ex As Exception
                                     Meldung = "Es gab einen Fehler beim Versuch die Artikelfeldzuweisung für " & AktFeldname & " zu machen. " & vbNewLine
                                     Meldung = Meldung & "Das Zielfeld ist vom Typ: STRING" & vbNewLine
@@ -716,7 +716,7 @@ WeitereFeldzuweisung:
                                     Protokoll.WriteErrorEntry(Meldung)
                                     GoTo WeitereFeldzuweisungLager
                                 End Try
-                                Artikelwerte.Add(AktFeldname, aktArtikelGrp)
+                                Artikelwerte.Add(AktFeldname, aktTextwert)
                             End If
 
                         End If
@@ -844,12 +844,12 @@ Springstelle_Naechster_Artikel:
             ''Artnr des Barcodes suchen - wenn der Barcode bereits an einen anderen Artikel hinterlegt ist, dann Fehlerausgabe
 
             strSQL = "Select ArtNR from CSIARTIKEL where CSIARTIKEL.BARCD='" & aktBarCD.Replace("'", "''") & "';"
-            aktArtikelGrp = FBGetOneStringValue(strSQL, "FEHLER", FB_CON_ArtikelLager)
+            aktTextwert = FBGetOneStringValue(strSQL, "FEHLER", FB_CON_ArtikelLager)
             ' FEHLER is the value returned when no row has this barcode. Any existing row with the
             ' barcode, including one of the same article, makes the unit be skipped.
-            If aktArtikelGrp <> "FEHLER" Then
+            If aktTextwert <> "FEHLER" Then
                 ''der BarCode ist schon an anderen Artikel vergeben
-                Meldung = "Beim Gebinde zum Artikel: " & aktArtnr & " wurde der Barcode : " & aktBarCD & " hinterlegt, der aber bereits beim Artikel: " & aktArtikelGrp & " hinterlegt ist. Doppelte Barcodes sind unzulässig."
+                Meldung = "Beim Gebinde zum Artikel: " & aktArtnr & " wurde der Barcode : " & aktBarCD & " hinterlegt, der aber bereits beim Artikel: " & aktTextwert & " hinterlegt ist. Doppelte Barcodes sind unzulässig."
                 Protokoll.WriteErrorEntry(Meldung)
                 GoTo Springstelle_Naechstes_Gebinde
             End If

@@ -310,13 +310,13 @@ Public Class FrmInventur2BP
         '===========================================================
         'Vorbereitetn für BGW - ist alles bereit?
         '===========================================================
-        Dim HiVorhanden As Boolean
+        Dim Hinzufügen As Boolean
         ' Overwrite mode passes False and add mode passes True. The worker reads this value as its
         ' Hinzufügen flag.
         If RadÜberschreiben.Checked = True Then
-            HiVorhanden = False
+            Hinzufügen = False
         Else
-            HiVorhanden = True
+            Hinzufügen = True
         End If
 
         '===========================================================
@@ -335,7 +335,7 @@ Public Class FrmInventur2BP
                 Bgw_INv2BP = New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True,
                 .WorkerSupportsCancellation = True}
             End If
-            Bgw_INv2BP.RunWorkerAsync(HiVorhanden)   'Parameter besagt, dass die evtl. vorhandene Inventurdaten noch aufaddiert werden sollen
+            Bgw_INv2BP.RunWorkerAsync(Hinzufügen)   'Parameter besagt, dass die evtl. vorhandene Inventurdaten noch aufaddiert werden sollen
 
             '===========================================================
             'do while Schleife einführen - da der BGW nicht genau kodiert 
@@ -383,7 +383,7 @@ Public Class FrmInventur2BP
 
         Dim ArtNr As String
         Dim LagNr As String
-        Dim InherezeugteMenge As Double
+        Dim NeueInvMenge As Double
         Dim HiBemerkung As String = ""
 
         Dim wo As String
@@ -480,7 +480,7 @@ Public Class FrmInventur2BP
 
                 If Hinzufügen Or Uebertragen.Contains(ArtNr & "|" & LagNr) Then
                     'Menge aufaddieren - Menge immer aufaddieren (ist von der Rekordanzahl ungleich 0)
-                    InherezeugteMenge = (DoubleNOTDBNull(BPLager.Fields("InvMge").Value, 0) + DoubleNOTDBNull(row("MENGE"), 0))
+                    NeueInvMenge = (DoubleNOTDBNull(BPLager.Fields("InvMge").Value, 0) + DoubleNOTDBNull(row("MENGE"), 0))
                     If StringNOTDBNull(BPLager.Fields("Info").Text, "").Trim <> "" Then
                         'Information übernehmen
                         HiBemerkung = StringNOTDBNull(BPLager.Fields("Info").Text, "") & vbNewLine & HiBemerkung
@@ -488,12 +488,12 @@ Public Class FrmInventur2BP
 
                 Else
                     'Lagermenge überschreiben
-                    InherezeugteMenge = DoubleNOTDBNull(row("MENGE"), 0)
+                    NeueInvMenge = DoubleNOTDBNull(row("MENGE"), 0)
                 End If
 
                 BPLager_Edit()
 
-                BPLager.Fields("InvMge").Value = InherezeugteMenge
+                BPLager.Fields("InvMge").Value = NeueInvMenge
                 BPLager.Fields("InvDat").Value = row("UHRZEIT")   'Datum der Inventur
                 BPLager.Fields("InvMgeKz").Value = True           'Inventur - Flag setzen damit es zukünftig erkannt werden kann und der Bestand angepasst werden kann.
                 ' Mge is copied before Post, so the stock quantity is kept next to the inventory

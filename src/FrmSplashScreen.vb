@@ -10,7 +10,7 @@ Public NotInheritable Class FrmSplashScreen
         Handles MyBase.Load
         Dim sLaufwerk As String = ""
         Dim sVerzeichnis As String = ""
-        Dim BPVersionTagesdatum As String = ""
+        Dim BPVersionRegistry As String = ""
         Dim BPVersionTag As String = ""
         Dim BPVersionNummer As String = ""
 
@@ -46,17 +46,17 @@ Public NotInheritable Class FrmSplashScreen
         ' before any Protokoll.WriteEntry, because it creates Protokoll.
         StartParameterCheck()
 
-        BPVersionTagesdatum = BPVersion_Registry()
+        BPVersionRegistry = BPVersion_Registry()
 
-        Protokoll.WriteEntry("büro+ Version Registry: *" & BPVersionTagesdatum & "*", 999)
+        Protokoll.WriteEntry("büro+ Version Registry: *" & BPVersionRegistry & "*", 999)
 
         ' Expects the registry value to contain at least one "|". Left takes the text before the
         ' first one and Mid the text after the last one, e.g. "Text|7012" gives "Text" and "7012".
-        BPVersionTag = Strings.Left(BPVersionTagesdatum, InStr(BPVersionTagesdatum, "|") - 1)
+        BPVersionTag = Strings.Left(BPVersionRegistry, InStr(BPVersionRegistry, "|") - 1)
 
         Protokoll.WriteEntry("büro+ Version Text: *" & BPVersionTag & "*", 999)
 
-        BPVersionNummer = Mid(BPVersionTagesdatum, InStrRev(BPVersionTagesdatum, "|") + 1)
+        BPVersionNummer = Mid(BPVersionRegistry, InStrRev(BPVersionRegistry, "|") + 1)
 
         Protokoll.WriteEntry("büro+ Wert: *" & BPVersionNummer & "*", 999)
 

@@ -171,11 +171,11 @@ Module IxvoTec
 
                                                         'Liste der Dateien, die initialisiert werden müssen
                                                         BPTabelleInitialisiert_Lower.Clear()
-                                                        For Each attentry In BPTabelleInitialisiert
+                                                        For Each Tabellenname In BPTabelleInitialisiert
                                                             ' Names ending in "_init" are left out. The match
                                                             ' ignores case because both sides are lowercased.
-                                                            If attentry.ToLower.EndsWith("_init") = False Then
-                                                                BPTabelleInitialisiert_Lower.Add(attentry.ToLower)
+                                                            If Tabellenname.ToLower.EndsWith("_init") = False Then
+                                                                BPTabelleInitialisiert_Lower.Add(Tabellenname.ToLower)
                                                             End If
                                                         Next
 

@@ -162,11 +162,11 @@ Public Module LL19
     ''' Die Bezeichner, die die aktiven Feldzuweisungen der Zieltabellen verwenden (USEDIDENTIFIERS,
     ''' wenn leer aus FELDZUWEISUNG gelesen).
     ''' </summary>
-    Public Function GetBenötigteZuweisungsVariablen(ByVal ZielTabellen As List(Of String), ByVal p2 As Object, ByVal p3 As String, ByVal p4 As String, ByVal p5 As Boolean, ByVal p6 As Object) As List(Of String)
+    Public Function GetBenötigteZuweisungsVariablen(ByVal ZielTabellen As List(Of String), ByVal DBVerbindung As Object, ByVal p3 As String, ByVal p4 As String, ByVal p5 As Boolean, ByVal p6 As Object) As List(Of String)
         Dim Ergebnis As New List(Of String)
         If ZielTabellen Is Nothing OrElse ZielTabellen.Count = 0 Then Return Ergebnis
 
-        Dim con As FbConnection = TryCast(p2, FbConnection)
+        Dim con As FbConnection = TryCast(DBVerbindung, FbConnection)
         If con Is Nothing Then con = FBConnection
 
         Try

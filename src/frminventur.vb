@@ -16,7 +16,7 @@ Public Class FrmInventur
     ''' </summary>
     Private InventurBPLagNr As String = ""
     Private InventurBPArtNr As String = ""
-    Private INventurBPKuBez As String = ""
+    Private InventurBPKuBez As String = ""
     Private InventurBPMge As String = ""
     Private InventurBarCd As String = ""
 
@@ -477,7 +477,7 @@ Public Class FrmInventur
         sqlcom = New FbCommand(sqlstring)
         ' String values are cut to 255 characters.
         sqlcom.Parameters.AddWithValue("@ARTNR", Microsoft.VisualBasic.Left(InventurBPArtNr.Trim, 255))
-        sqlcom.Parameters.AddWithValue("@KUBEZ", Microsoft.VisualBasic.Left(INventurBPKuBez.Trim, 255))
+        sqlcom.Parameters.AddWithValue("@KUBEZ", Microsoft.VisualBasic.Left(InventurBPKuBez.Trim, 255))
         sqlcom.Parameters.AddWithValue("@LAGNR", Microsoft.VisualBasic.Left(InventurBPLagNr.Trim, 255))
         sqlcom.Parameters.AddWithValue("@MGE", Menge)
         sqlcom.Parameters.AddWithValue("@TABLETBEZ", Microsoft.VisualBasic.Left(TabletBez.Trim, 255))
@@ -654,7 +654,7 @@ Public Class FrmInventur
 
             InventurBPLagNr = ""
             InventurBPArtNr = ""
-            INventurBPKuBez = ""
+            InventurBPKuBez = ""
             InventurBarCd = ""
             TxtMge.Text = "1"
 
@@ -968,7 +968,7 @@ Weiter:
                     txtLagNr.Text = "---"
                     InventurBarCd = TxtBarCd.Text
                     InventurBPArtNr = ArtNrImLager
-                    INventurBPKuBez = LblErkannterArtikel.Text.Trim
+                    InventurBPKuBez = LblErkannterArtikel.Text.Trim
 
                     LBoxLager.Items.Clear()
 
@@ -1204,7 +1204,7 @@ Weiter:
 
                         InventurBPLagNr = ""
                         InventurBPArtNr = ""
-                        INventurBPKuBez = ""
+                        InventurBPKuBez = ""
                         InventurBarCd = ""
                         TxtMge.Text = "1"
 
@@ -1234,7 +1234,7 @@ Weiter:
 
                             InventurBPLagNr = ""
                             InventurBPArtNr = ""
-                            INventurBPKuBez = ""
+                            InventurBPKuBez = ""
                             InventurBarCd = ""
                             TxtMge.Text = "1"
 
@@ -1265,7 +1265,7 @@ Weiter:
             ' The article is only held here. It is written by InvDatensatzhinzu at the next input
             ' or on Exit.
             InventurBPArtNr = ArtNrImLager
-            INventurBPKuBez = LblErkannterArtikel.Text.Trim
+            InventurBPKuBez = LblErkannterArtikel.Text.Trim
             InventurBarCd = TxtBarCd.Text
 
             'und auch gleich anzeigen...
