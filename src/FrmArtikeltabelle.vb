@@ -89,7 +89,7 @@ Public Class FrmArtikeltabelle
       ' "Anzahl: 1000 / 5230".
       recordCount = FBGetRecordcount("CSIARTIKEL", "", FB_CON_ArtikelLager)
       LayoutString = CStr(FBGetProgrammParameter("LAYOUT_CSIARTIKEL", FBProgramParameterType.STRING, "APPPARAMETER", Nothing))
-      FBFillDataset("CSIARTIKEL", 140, "", Me.txtSQLQuery.Text, "", FB_CON_ArtikelLager, Nothing)
+      FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", Me.txtSQLQuery.Text, "", FB_CON_ArtikelLager, Nothing)
 
 
       ' Old columns are removed so columns from a previous query do not remain when the new result

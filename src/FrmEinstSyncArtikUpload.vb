@@ -150,7 +150,7 @@ Public Class FrmEinstSyncArtikUpload
       queryString = queryString & "UPORDOWN='" & "UP" & "' " _
       & " and invisible=0 order by feldname;"
 
-      FBFillDataset("FELDZUWEISUNGEN", 110, "", queryString, "", Nothing, Nothing)
+      FBFillDataset("FELDZUWEISUNGEN", FBDataAdapter_FELDZUWEISUNGEN_Artikel, "", queryString, "", Nothing, Nothing)
 
       Feldnamen.Clear()
       Feldnamen.Add("FELDNAME")

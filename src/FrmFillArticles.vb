@@ -377,7 +377,7 @@ Public Class FrmFillArticles
         ' second Add of the same key would throw.
         strSQL = strSQL & " from Feldzuweisungen where inaktiv='FALSE' and Zieltabelle='CSIARTIKEL' and upper(Feldname)<>'BILD1';"
 
-        FBFillDataset("FeldzuweisungenArtikel", 110, "", strSQL, "", Nothing, Nothing)
+        FBFillDataset("FeldzuweisungenArtikel", FBDataAdapter_FELDZUWEISUNGEN_Artikel, "", strSQL, "", Nothing, Nothing)
 
         strSQL = "Select "
         strSQL = strSQL & " FELDZUWEISUNGEN.ID,"
@@ -393,7 +393,7 @@ Public Class FrmFillArticles
         strSQL = strSQL & " FELDZUWEISUNGEN.USEDIDENTIFIERS"
         strSQL = strSQL & " from Feldzuweisungen where inaktiv='FALSE' and Zieltabelle='CSILAGER';"
 
-        FBFillDataset("FeldzuweisungenLager", 130, "", strSQL, "", Nothing, Nothing)
+        FBFillDataset("FeldzuweisungenLager", FBDataAdapter_FELDZUWEISUNGEN_Lager, "", strSQL, "", Nothing, Nothing)
 
         W.Art = BGWProgressArt.MELDUNG
         W.Meldung = "Artikel werden eingelesen..."
@@ -828,7 +828,7 @@ Springstelle_Naechster_Artikel:
 
             ''Gibt es den Artikel dazu:
             strSQL = "Select * from CSIARTIKEL where CSIARTIKEL.ARTNR='" & aktArtnr.Replace("'", "''") & "';"
-            FBFillDataset("CSIARTIKEL", 140, "", strSQL, "", FB_CON_ArtikelLager, Nothing)
+            FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", strSQL, "", FB_CON_ArtikelLager, Nothing)
             ' A packaging unit is written only if its master article exists locally. Articles
             ' rejected by the rule therefore get no packaging units either.
             If IsNothing(FBDataset.Tables("CSIARTIKEL")) Then
@@ -992,7 +992,7 @@ Springstelle_Naechstes_Gebinde:
 
             ''wenn es identische Barcodes in der lokalen Tabelle gibt - als FEHLER anzeigen -
             Dim strSQL As String = "select BarCD, count(*) from CSIARTIKEL where barcd<>'' group by BarCD having count(*) > 1;"
-            FBFillDataset("CSIARTIKEL", 140, "", strSQL, "", FB_CON_ArtikelLager, Nothing)
+            FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", strSQL, "", FB_CON_ArtikelLager, Nothing)
 
             ' The status is set before the modal dialog. The wait loop has already been released
             ' by the time the dialog closes.

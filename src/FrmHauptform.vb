@@ -49,7 +49,7 @@ Public Class FrmHauptForm
                 Updatecheck.CheckforFull = True
                 Updatecheck.URL_PHP_BETA = ""
                 Updatecheck.URL_PHP_FULL = "https://www.updates.example/Dateien/V5/IxvoTec/IxvoTecVersion.php"
-                Updatecheck.CurrentFullVersion = 2006
+                Updatecheck.CurrentFullVersion = InterneProgrammVersionNummerKurz
                 Updatecheck.ChangeURLPath = "https://www.updates.example/Dateien/V5/IxvoTec/IxvoTecChange.txt"
 
                 Updatecheck.CheckforBeta = False
@@ -372,7 +372,7 @@ Public Class FrmHauptForm
             ' Inside the IDE a lower current version is passed than in the installed program.
             Updatecheck.CurrentFullVersion = 1000
         Else
-            Updatecheck.CurrentFullVersion = 2006
+            Updatecheck.CurrentFullVersion = InterneProgrammVersionNummerKurz
         End If
 
         Updatecheck.ChangeURLPath = "https://www.updates.example/Dateien/V5/IxvoTec/IxvoTecChange.txt"

@@ -228,7 +228,7 @@ Public Class FrmInventur2BP
         wo = wo & " CSIINVENTUR.ARTNR"
         wo = wo & ";"
 
-        Call FBFillDataset("CSIINVENTUR", 160, "", wo, "", Nothing, Nothing)
+        Call FBFillDataset("CSIINVENTUR", fbdataadapter_CSIInventur, "", wo, "", Nothing, Nothing)
 
         DGV_CSIInventur.DataSource = FBDataset.Tables("CSIINVENTUR")
         DGV_CSIInventur.AutoBinding = True
@@ -439,7 +439,7 @@ Public Class FrmInventur2BP
         wo = wo & " CSIINVENTUR.ARTNR"
         wo = wo & ";"
 
-        FBFillDataset("CSIINVENTURALLE", 172, "", wo, "", Nothing, Nothing)
+        FBFillDataset("CSIINVENTURALLE", fbdataadapter_CSIInventurALLE, "", wo, "", Nothing, Nothing)
 
         Rekordanzahl = FBDataset.Tables("CSIINVENTURALLE").Rows.Count
         Counter = 0

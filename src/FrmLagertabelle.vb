@@ -96,7 +96,7 @@ Public Class FrmLagertabelle
         ' against all rows, for example "Anzahl: 1000 / 4200".
         Dim gesamt As Integer = FBGetRecordcount("CSILAGER", "", FB_CON_ArtikelLager)
         Dim Spaltenlayout As String = CStr(FBGetProgrammParameter("LAYOUT_CSILAGER", FBProgramParameterType.STRING, "APPPARAMETER", Nothing))
-        FBFillDataset("CSILAGER", 150, "", TxtSQLQuery.Text, "", FB_CON_ArtikelLager, Nothing)
+        FBFillDataset("CSILAGER", fbdataAdapter_CSILager, "", TxtSQLQuery.Text, "", FB_CON_ArtikelLager, Nothing)
 
 
 

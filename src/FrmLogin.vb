@@ -93,21 +93,21 @@ Public Class FrmLogin
 
     Email_ProtokollParameter_Zusammenstellen()
 
-    ' A stored 0 counts as unset and is replaced by 2006001, so the check below only fires for a
-    ' nonzero value below that.
+    ' A stored 0 counts as unset and is replaced by InterneProgrammVersionNummerLang, so the check
+    ' below only fires for a nonzero value below that.
     ProgrammVersionDatenbank = CInt(FBGetProgrammParameter("PROGRAMMVERSION", FBProgramParameterType.INTEGER, "APPPARAMETER", Nothing))
     If ProgrammVersionDatenbank = 0 Then
-      ProgrammVersionDatenbank = 2006001
+      ProgrammVersionDatenbank = InterneProgrammVersionNummerLang
       FBSetProgrammParameter("PROGRAMMVERSION", FBProgramParameterType.INTEGER, ProgrammVersionDatenbank, "APPPARAMETER", Nothing)
     End If
-    If ProgrammVersionDatenbank < 2006001 Then
+    If ProgrammVersionDatenbank < InterneProgrammVersionNummerLang Then
       ' Started with "dbsync", the PRECHECKOK flag is left as it is.
       If Not ProgrammStartParameter.ToLower = "dbsync" Then
         FBSetProgrammParameter("PRECHECKOK", FBProgramParameterType.BOOLEAN, False, "APPPARAMETER", Nothing)
       End If
     End If
 
-    FBSetProgrammParameter("PROGRAMMVERSION", FBProgramParameterType.INTEGER, 2006001, "APPPARAMETER", Nothing)
+    FBSetProgrammParameter("PROGRAMMVERSION", FBProgramParameterType.INTEGER, InterneProgrammVersionNummerLang, "APPPARAMETER", Nothing)
     FBSetProgrammParameter("DIAGNOSEMAX", FBProgramParameterType.BOOLEAN, False, "APPPARAMETER", Nothing)
     ' DBVersion may already have been raised by Datenbank_auf_updates_pruefen above.
     FBSetProgrammParameter("DBVERSION", FBProgramParameterType.INTEGER, DBVersion, "APPPARAMETER", Nothing)

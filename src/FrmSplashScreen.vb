@@ -153,7 +153,7 @@ Public NotInheritable Class FrmSplashScreen
 
         Meldung = "Das Programm wurde gestartet." + vbCrLf + "Die Startparameter waren: " + vbCrLf + Environment.CommandLine
         Protokoll.WriteEntry(Meldung, 999)
-        Protokoll.WriteEntry("Programmversion: " & GetProgrammversion(True) & " (" & (2006001).ToString & ")", 999)
+        Protokoll.WriteEntry("Programmversion: " & GetProgrammversion(True) & " (" & InterneProgrammVersionNummerLang.ToString & ")", 999)
 
     End Sub
     Public Sub PBarPlus()

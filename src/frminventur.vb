@@ -76,7 +76,7 @@ Public Class FrmInventur
         If Not BarcodePräfix = "" Then
 
             'Barcode entspricht ">" (223 - 0 - E2 - 226)
-            If e.KeyValue = 226 And e.Shift = False Then
+            If e.KeyValue = Keys.OemBackslash And e.Shift = False Then
 
                 ' Prefix key seen: scanner input is in progress. The +/- quantity keys below are
                 ' ignored until Enter ends it.
@@ -399,7 +399,7 @@ Public Class FrmInventur
                             "GROUP BY CSILAGER.LAGNR ORDER BY CSILAGER.LAGNR;"
 
             'Tabelle CSILAGER  muss existieren -->FBArtikelLager
-            FBFillDataset("CSILAGER", 150, "", sqlstring, , FB_CON_ArtikelLager)
+            FBFillDataset("CSILAGER", fbdataAdapter_CSILager, "", sqlstring, , FB_CON_ArtikelLager)
 
             If IsNothing(FBDataset.Tables("CSILAGER")) Then
 
@@ -514,7 +514,7 @@ Public Class FrmInventur
                 "Select FIRST 500 CSIINVENTUR.ID,CSIINVENTUR.ARTNR,CSIINVENTUR.KUBEZ,CSIINVENTUR.MGE,CSIINVENTUR.LAGNR," &
                 "CSIINVENTUR.CHANGETIME from CSIINVENTUR order by CSIINVENTUR.CHANGETIME DESC;"
 
-        FBFillDataset("CSIINVENTUR", 160, "", sqlstring)
+        FBFillDataset("CSIINVENTUR", fbdataadapter_CSIInventur, "", sqlstring)
 
         DGV_CSIINVENTUR.DataSource = FBDataset.Tables("CSIINVENTUR")
         DGV_CSIINVENTUR.AutoBinding = True
@@ -690,7 +690,7 @@ Public Class FrmInventur
             sqlstring = "select artnr,kubez,bild1,vk0preis,einh from csiartikel where csiartikel.barcd = '" &
                         AktBarcode.Replace("'", "''") & "';"
 
-            FBFillDataset("CSIARTIKEL", 140, "", sqlstring, , FB_CON_ArtikelLager)
+            FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", sqlstring, , FB_CON_ArtikelLager)
 
             'Wenn zu dem Barcode nichts in der Datenbank gefunden werden konnte...
             If FBDataset.Tables("CSIARTIKEL").Rows.Count = 0 Then
@@ -703,7 +703,7 @@ Public Class FrmInventur
                     sqlstring = "select artnr,kubez,bild1,vk0preis,einh from csiartikel where csiartikel.artnr = '" &
                         AktBarcode.Replace("'", "''") & "';"
 
-                    FBFillDataset("CSIARTIKEL", 140, "", sqlstring, , FB_CON_ArtikelLager)
+                    FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", sqlstring, , FB_CON_ArtikelLager)
 
                     If FBDataset.Tables("CSIARTIKEL").Rows.Count > 0 Then
 
@@ -741,7 +741,7 @@ Public Class FrmInventur
                                 sqlstring = "select artnr,kubez,bild1,vk0preis,einh from csiartikel where csiartikel.barcd = '" &
                                             AktBarcode.Replace("'", "''") & "';"
 
-                                FBFillDataset("CSIARTIKEL", 140, "", sqlstring, , FB_CON_ArtikelLager)
+                                FBFillDataset("CSIARTIKEL", FBDataAdapter_CSIArtikel, "", sqlstring, , FB_CON_ArtikelLager)
 
                                 If FBDataset.Tables("CSIARTIKEL").Rows.Count > 0 Then
 
@@ -929,7 +929,7 @@ Weiter:
 
             'Lagerstandort ermitteln
             sqlstring = "Select LagNr,BEZ from CSILager where csilager.artnr='" & ArtNrImLager.Replace("'", "''") & "';"
-            FBFillDataset("CSILAGER", 150, "", sqlstring, , FB_CON_ArtikelLager)
+            FBFillDataset("CSILAGER", fbdataAdapter_CSILager, "", sqlstring, , FB_CON_ArtikelLager)
 
             'wenn keine Dateien in der CSiLAGER-Tabelle zu ArtNr sind
             If FBDataset.Tables("CSILAGER").Rows.Count = 0 Then

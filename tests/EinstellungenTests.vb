@@ -129,7 +129,7 @@ Public Class EinstellungenTests
         Assert.Equal(Seite.LblVorschau.Text, Vorschau)
         Seite.DGVFelder.Rows(1).Cells(1).Selected = True
         Assert.Equal("BARCD", Seite.lblFeldname.Text)
-        FBFillDataset("PRUEFUNG", 110, "", "SELECT FELDZUWEISUNG, USEDIDENTIFIERS FROM FELDZUWEISUNGEN WHERE FELDNAME='ARTNR' AND ZIELTABELLE='CSIARTIKEL'", "", Nothing, Nothing)
+        FBFillDataset("PRUEFUNG", FBDataAdapter_FELDZUWEISUNGEN_Artikel, "", "SELECT FELDZUWEISUNG, USEDIDENTIFIERS FROM FELDZUWEISUNGEN WHERE FELDNAME='ARTNR' AND ZIELTABELLE='CSIARTIKEL'", "", Nothing, Nothing)
         Assert.Equal("ARTIKEL.Gibtsnicht", FBDataset.Tables("PRUEFUNG").Rows(0)(0))
         Assert.Contains("ARTIKEL.Gibtsnicht", CStr(FBDataset.Tables("PRUEFUNG").Rows(0)(1)))
         Seite.cmdCheckAllForErrors.PerformClick()
