@@ -662,7 +662,7 @@ Public Class FrmAbgleich
 
                             End Try
 
-                            Protokoll.WriteEntryProcedure(Zielvariable & ":" & zwischenergebnisS.ToString, 10)
+                            Protokoll.WriteEntryProcedure(Zielvariable & ":" & zwischenergebnisS, 10)
 
                         End Select
 

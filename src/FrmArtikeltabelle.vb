@@ -1,18 +1,11 @@
 Public Class FrmArtikeltabelle
    Private Sub FrmEinstArtikeltabelle_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-      Dim tmp As String
-
       ' Layout, size and position are saved before the ArtikelLager database is closed below.
-      tmp = LightGrid_SaveColumnLayoutOrder(DGVCSIArtikel)
-      FBSetProgrammParameter("LAYOUT_CSIARTIKEL", FBProgramParameterType.STRING, tmp, "APPPARAMETER", Nothing)
-      Dim Breite As Integer = Me.Width
-      Dim hoehe As Integer = Me.Height
-      Dim TOP As Integer = Me.Top
-      Dim left As Integer = Me.Left
-      FBSetProgrammParameter("CSIArtikelTabelle_Breite", FBProgramParameterType.INTEGER, Breite, "APPPARAMETER", Nothing)
-      FBSetProgrammParameter("CSIArtikeltabelle_Hoehe", FBProgramParameterType.INTEGER, hoehe, "APPPARAMETER", Nothing)
-      FBSetProgrammParameter("CSIArtikeltabelle_TOP", FBProgramParameterType.INTEGER, TOP, "APPPARAMETER", Nothing)
-      FBSetProgrammParameter("CSIArtikeltabelle_Left", FBProgramParameterType.INTEGER, left, "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("LAYOUT_CSIARTIKEL", FBProgramParameterType.STRING, LightGrid_SaveColumnLayoutOrder(DGVCSIArtikel), "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("CSIArtikelTabelle_Breite", FBProgramParameterType.INTEGER, Me.Width, "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("CSIArtikeltabelle_Hoehe", FBProgramParameterType.INTEGER, Me.Height, "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("CSIArtikeltabelle_TOP", FBProgramParameterType.INTEGER, Me.Top, "APPPARAMETER", Nothing)
+      FBSetProgrammParameter("CSIArtikeltabelle_Left", FBProgramParameterType.INTEGER, Me.Left, "APPPARAMETER", Nothing)
 
 
       FBArtikelLagerDBSchliessen()

@@ -192,8 +192,6 @@ Public Class FrmEinstSyncArtikUpload
 
    Public Sub DGVTabellenfelderClick(Zelle As PureComponents.EntrySet.Lists.LightGrid.CellClickEventArgs)
 
-      Dim DerTrue As Boolean = True
-      Dim LetzeFeldzuweisung(2) As String
       Dim FeldInfo As String
       Dim FeldLaenge As Integer
 
@@ -234,12 +232,10 @@ Public Class FrmEinstSyncArtikUpload
       ' and any other empty assignment clears the preview. Filled assignments keep the evaluated
       ' preview.
       Select Case Ist_Pflichtfeld
-         Case Is = True
-            If Ist_Pflichtfeld = DerTrue Then ' Pflichtfeld
-               If txtFeldzuweisung.Text.Trim = "" Then
-                  LblVorschau.Text = "FEHLER: Pflichtfeld nicht gefüllt"
-                  LblVorschau.BackColor = Drawing.Color.LightPink
-               End If
+         Case Is = True ' Pflichtfeld
+            If txtFeldzuweisung.Text.Trim = "" Then
+               LblVorschau.Text = "FEHLER: Pflichtfeld nicht gefüllt"
+               LblVorschau.BackColor = Drawing.Color.LightPink
             End If
          Case Else
             If txtFeldzuweisung.Text.Trim = "" Then
@@ -330,7 +326,6 @@ Public Class FrmEinstSyncArtikUpload
       LblVorschau.BackColor = Drawing.Color.White
 
       Dim Zuweisung As String = txtFeldzuweisung.Text                '' Text aus dem entsprechenden Feld der Tabelle wird in Paramater kopiert
-      Dim FeldName As String = lblFeldname.Text
 
       If ComboBPVorschauDemoArtikNr.BackColor <> Drawing.Color.LightGreen Then
          LblVorschau.BackColor = Drawing.Color.LightPink

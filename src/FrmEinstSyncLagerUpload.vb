@@ -186,7 +186,6 @@ Public Class FrmEinstSyncLagerUpload
     Public Sub DGVTabellenfelderClick(Zelle As PureComponents.EntrySet.Lists.LightGrid.CellClickEventArgs)
         Dim VFelder As String
         Dim FeldlängeGesamt As Integer
-        Dim Felder(2) As String
 
         ' Saves the previously shown field before this row's values overwrite the text box. "ID"
         ' is the label's designer text and means no field has been selected yet.
@@ -299,7 +298,6 @@ Public Class FrmEinstSyncLagerUpload
 
     Public Sub Feldzuweisung_Textchange()
         Dim Ausdruck As String
-        Dim strFND As String
         Dim isFields As Boolean
         Dim Strresult As String
         Dim strsql As String
@@ -329,7 +327,6 @@ Public Class FrmEinstSyncLagerUpload
         lblVorschau.BackColor = Color.White
 
         Ausdruck = txtFeldzuweisung.Text
-        strFND = lblFeldname.Text
 
         'Feldbezeichnungen für LL definieren und festlegen
         Try

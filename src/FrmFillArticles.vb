@@ -944,7 +944,7 @@ Springstelle_Naechstes_Gebinde:
                     ' The shown counter is capped at the total so the text never reads e.g.
                     ' 251/250.
                     If w.Counter > w.Rekordanzahl Then w.Counter = w.Rekordanzahl
-                    LblFortschritt.Text = w.Meldung & " " & CStr(w.Counter) & "/" & CStr(w.Rekordanzahl)
+                    LblFortschritt.Text = w.Meldung & " " & w.Counter & "/" & w.Rekordanzahl
                 Else
                     LblFortschritt.Text = w.Meldung
                 End If

@@ -52,7 +52,6 @@ Public Class FrmInventur2BP
 
     Private Sub FrmInventur2BP_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Dim Datum_MinWert As Date
-        Dim Mindestdatum As String
         '=====================================================
         'Hintergrund aufbauen
         '=====================================================
@@ -80,8 +79,7 @@ Public Class FrmInventur2BP
         '=====================================================
         'Mindestdatum einstellen
         '=====================================================
-        Mindestdatum = "select min(changetime) as Minimum from CSIINVENTUR;"
-        Datum_MinWert = FBGetOneDateValue(Mindestdatum, #1/1/1900#, Nothing)
+        Datum_MinWert = FBGetOneDateValue("select min(changetime) as Minimum from CSIINVENTUR;", #1/1/1900#, Nothing)
         ' Assigning the value normally raises ValueChanged, which loads the grid. 1/1/1900 is
         ' passed as the fallback value.
         dtpAbgleichab.Value = Datum_MinWert

@@ -10,14 +10,10 @@ Public Class FrmLagertabelle
         Dim Spaltenlayout As String = LightGrid_SaveColumnLayoutOrder(Me.DGVCSILager)
         FBSetProgrammParameter("LAYOUT_CSILAGER", FBProgramParameterType.STRING, Spaltenlayout, "APPPARAMETER", Nothing)
 
-        Dim mywidth As Integer = Me.Width
-        Dim myheight As Integer = Me.Height
-        Dim mytop As Integer = Me.Top
-        Dim myleft As Integer = Me.Left
-        FBSetProgrammParameter("CSILagertabelle_Breite", FBProgramParameterType.INTEGER, mywidth, "APPPARAMETER", Nothing)
-        FBSetProgrammParameter("CSILagertabelle_Hoehe", FBProgramParameterType.INTEGER, myheight, "APPPARAMETER", Nothing)
-        FBSetProgrammParameter("CSILagertabelle_TOP", FBProgramParameterType.INTEGER, mytop, "APPPARAMETER", Nothing)
-        FBSetProgrammParameter("CSILagertabelle_Left", FBProgramParameterType.INTEGER, myleft, "APPPARAMETER", Nothing)
+        FBSetProgrammParameter("CSILagertabelle_Breite", FBProgramParameterType.INTEGER, Me.Width, "APPPARAMETER", Nothing)
+        FBSetProgrammParameter("CSILagertabelle_Hoehe", FBProgramParameterType.INTEGER, Me.Height, "APPPARAMETER", Nothing)
+        FBSetProgrammParameter("CSILagertabelle_TOP", FBProgramParameterType.INTEGER, Me.Top, "APPPARAMETER", Nothing)
+        FBSetProgrammParameter("CSILagertabelle_Left", FBProgramParameterType.INTEGER, Me.Left, "APPPARAMETER", Nothing)
     End Sub
 
 
@@ -36,8 +32,7 @@ Public Class FrmLagertabelle
         End If
 
         ' The query must not run unless the ArtikelLager database is open.
-        Dim erg As Boolean = IxvoTec.FBArtikelLagerDBOeffnen
-        If erg = False Then
+        If IxvoTec.FBArtikelLagerDBOeffnen = False Then
             Meldung = "Es gab einen Fehler beim Versuch die ArtikelLager Datenbankdatei zu öffnen."
             MessageBox.Show(Meldung)
             Exit Sub

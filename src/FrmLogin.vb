@@ -229,10 +229,10 @@ Public Class FrmLogin
 
         FrmSplashScreen.PBarFortschritt.Value = 4
         FrmSplashScreen.PBarFortschritt.Refresh()
-        Meldung = "" & BPProgrammversion & " wurde erfolgreich initialisiert."
+        Meldung = BPProgrammversion & " wurde erfolgreich initialisiert."
 
         Protokoll.WriteEntry("frmLogin OK: " & Meldung, 999)
-        Protokoll.WriteEntry("" & BPProgrammversion & " Tabellen werden initialisiert...", 999)
+        Protokoll.WriteEntry(BPProgrammversion & " Tabellen werden initialisiert...", 999)
         If BP_Tabellen_Initialisieren() Then
 
           Protokoll.WriteEntry("Tabellen initialisieren: " & SWBP.ElapsedMilliseconds.ToString, 999)

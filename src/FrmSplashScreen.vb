@@ -8,7 +8,6 @@ Public NotInheritable Class FrmSplashScreen
     Private Sub SplashScreen_Load(ByVal sender As Object,
                                   ByVal e As System.EventArgs) _
         Handles MyBase.Load
-        Dim sLaufwerk As String = ""
         Dim sVerzeichnis As String = ""
         Dim BPVersionRegistry As String = ""
         Dim BPVersionTag As String = ""
@@ -28,8 +27,6 @@ Public NotInheritable Class FrmSplashScreen
         ' Takes the last folder name of the executable's directory, e.g. C:\Apps\IxvoTec2 gives
         ' "IxvoTec2", so each install folder gets its own data folder.
         sVerzeichnis = Mid(Path.GetDirectoryName(Application.ExecutablePath), InStrRev(Path.GetDirectoryName(Application.ExecutablePath), "\") + 1)
-
-        sLaufwerk = Path.GetDirectoryName(Application.StartupPath)
 
         If IsIde() Then
             CommonAppDataFolder = Path.Combine(CommonAppDataFolder, "IxvoTec")
@@ -63,7 +60,7 @@ Public NotInheritable Class FrmSplashScreen
         Protokoll.WriteEntry("büro+ Mindestversion: *6990*", 999)
 
         ' Val returns 0 for empty or non-numeric text, so such a value counts as too old.
-        If Val(BPVersionNummer) < Val("6990") Then
+        If Val(BPVersionNummer) < 6990 Then
             Meldung = "ACHTUNG - Ihre Version vom " & BPVersionTag & " ist zu alt." & vbCrLf
             Meldung = Meldung & "Ihr Versionsstand: " & BPVersionNummer & vbCrLf
             Meldung = Meldung & "Mindestversionsstand: 6990" & vbCrLf
@@ -102,7 +99,6 @@ Public NotInheritable Class FrmSplashScreen
 
         blnHilfe = False
 
-        Dim rex As New System.Text.RegularExpressions.Regex("^/(?<name>\w+)(?:\:(?<value>.+)$|\:$|$)", System.Text.RegularExpressions.RegexOptions.Compiled)
         ProgrammStartParameter = "" 'eine Zeichenkette mit den gültigen Programmstartparametern
 
         Dim Arguments() As String = System.Environment.GetCommandLineArgs()
@@ -117,8 +113,7 @@ Public NotInheritable Class FrmSplashScreen
                     pName = argument.Substring(1)
                 End If
 
-                Dim lPName As String = pName.ToLower()
-                Select Case lPName
+                Select Case pName.ToLower()
                     Case "?"
                         blnHilfe = True
                 End Select

@@ -51,7 +51,6 @@ Module IxvoTec
         Dim INIAcc As INIAccess
         Dim ServerType As String = ""
 
-        Dim INIServer As String = ""
         Dim FBAlias As String = ""
 
         If IO.File.Exists(INIFile) = False Then
@@ -588,22 +587,20 @@ Module IxvoTec
     ''' </summary>
     Public Sub Email_ProtokollParameter_Zusammenstellen()
         SMTPProtokollParameter.AuthPassword = CStr(FBGetProgrammParameter("smtpauthpassword", FBProgramParameterType.PASSWORD, "APPPARAMETER"))
-        SMTPProtokollParameter.AuthUser = CStr(StringNOTDBNull(FBGetProgrammParameter("smtpAuthUser", FBProgramParameterType.STRING, "APPPARAMETER"), ""))
-        SMTPProtokollParameter.EmailNotice_Hard_Error = CBool(BooleanNotDBnull(FBGetProgrammParameter("EmailNotice_Hard_Error", FBProgramParameterType.BOOLEAN, "APPPARAMETER"), False))
-        SMTPProtokollParameter.SMTPServer = CStr(StringNOTDBNull(FBGetProgrammParameter("smtpserver", FBProgramParameterType.STRING, "APPPARAMETER"), ""))
+        SMTPProtokollParameter.AuthUser = StringNOTDBNull(FBGetProgrammParameter("smtpAuthUser", FBProgramParameterType.STRING, "APPPARAMETER"), "")
+        SMTPProtokollParameter.EmailNotice_Hard_Error = BooleanNotDBnull(FBGetProgrammParameter("EmailNotice_Hard_Error", FBProgramParameterType.BOOLEAN, "APPPARAMETER"), False)
+        SMTPProtokollParameter.SMTPServer = StringNOTDBNull(FBGetProgrammParameter("smtpserver", FBProgramParameterType.STRING, "APPPARAMETER"), "")
         ' The port is stored as a string parameter and converted to an integer. A missing value
         ' gives 0.
-        SMTPProtokollParameter.SMTPPort = CInt(IntegerNotDBNull(FBGetProgrammParameter("SMTPport", FBProgramParameterType.STRING, "APPPARAMETER"), 0))
-        SMTPProtokollParameter.Mailfrom = CStr(StringNOTDBNull(FBGetProgrammParameter("SMTPAbsender", FBProgramParameterType.STRING, "APPPARAMETER"), ""))
-        SMTPProtokollParameter.Mailto = CStr(StringNOTDBNull(FBGetProgrammParameter("SMTPEmpfaenger", FBProgramParameterType.STRING, "APPPARAMETER"), ""))
+        SMTPProtokollParameter.SMTPPort = IntegerNotDBNull(FBGetProgrammParameter("SMTPport", FBProgramParameterType.STRING, "APPPARAMETER"), 0)
+        SMTPProtokollParameter.Mailfrom = StringNOTDBNull(FBGetProgrammParameter("SMTPAbsender", FBProgramParameterType.STRING, "APPPARAMETER"), "")
+        SMTPProtokollParameter.Mailto = StringNOTDBNull(FBGetProgrammParameter("SMTPEmpfaenger", FBProgramParameterType.STRING, "APPPARAMETER"), "")
         SMTPProtokollParameter.Prio = 1
         SMTPProtokollParameter.EnableSSL = BooleanNotDBnull(FBGetProgrammParameter("SMTPEnableSSL", FBProgramParameterType.BOOLEAN, "APPPARAMETER"), False)
     End Sub
 
     Public Function ChilkatFtp_Verbindung_Aufbauen(ByVal Komplett As Boolean) As String
-        Dim VcHosTeintrag As String = ""
-
-        Return VcHosTeintrag
+        Return ""
     End Function
 
     Public Sub MediaQueueFormularupdate(ByVal Anzeigebild As System.Drawing.Image, ByVal Prozent As Integer)

@@ -95,8 +95,7 @@ Public Class EinstellungenTests
         For Each Eingabe In {"Lager", "Charge"}
             g.BeginEdit(True)
             g.EditingControl.Text = Eingabe
-            Dim Tab = Message.Create(g.EditingControl.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero)
-            g.EditingControl.PreProcessMessage(Tab)
+            g.EditingControl.PreProcessMessage(Message.Create(g.EditingControl.Handle, &H100, New IntPtr(CInt(Keys.Tab)), IntPtr.Zero))
         Next
         Einst.CmdExit.PerformClick()
         FBFillDataset("PRUEFUNG", 110, "", "SELECT TABELLE, FELDNAME FROM BPFELDER", "", Nothing, Nothing)

@@ -1,4 +1,4 @@
-''' <summary>The missing forms, each from its caller: magnifier, number pad, update check, change log, SQL page.</summary>
+''' <summary>The smaller forms, each opened from its caller: magnifier, number pad, update check, change log, SQL page.</summary>
 Public Class FormulareTests
 
     ''' <summary>The main window after the sign-in to büro+, its menu enabled.</summary>

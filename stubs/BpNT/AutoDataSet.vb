@@ -159,8 +159,7 @@ Namespace BpNT
 
     Public Sub CancelRange()
       _ranged = False
-      Dim cur = AktuelleZeile()
-      Neuaufbau(cur)
+      Neuaufbau(AktuelleZeile())
     End Sub
 
     Public Sub SetRangeStart()
